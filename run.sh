@@ -33,8 +33,9 @@ case "$1" in
     dotnet build stubs/GoMenu/GoMenu.vbproj
     if [ "$2" = hqm ]; then
       mkdir -p src/bin/C:/GoBK
-      cp stubs/GoMenu/bin/GoMenu.exe 'src/bin/C:\GoBK\GoMenu.exe'
-      cp stubs/GoMenu/bin/GoMenu.exe src/bin/C:/GoBK/GoMenu.exe
+      cp stubs/GoMenu/bin/Debug/net48/GoMenu.exe 'src/bin/C:\GoBK\GoMenu.exe'
+      cp stubs/GoMenu/bin/Debug/net48/GoMenu.exe src/bin/C:/GoBK/GoMenu.exe
+      chmod +x 'src/bin/C:\GoBK\GoMenu.exe'
     fi
     cd src/bin && mono AP103.exe
     ;;

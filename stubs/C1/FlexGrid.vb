@@ -103,6 +103,7 @@ Namespace C1.Win.C1FlexGrid.Classic
         ''' typed one (the handler may change it); Cancel keeps the old value, otherwise EditText
         ''' becomes the cell value.</summary>
         Public Event ValidateEdit As EventHandler(Of ValidateEditEventArgs)
+        ''' <summary>After the current cell moves to another data cell.</summary>
         Public Event AfterRowColChange As EventHandler(Of RangeEventArgs)
         Public Event AfterSelChange As EventHandler(Of RangeEventArgs)
 
@@ -119,6 +120,8 @@ Namespace C1.Win.C1FlexGrid.Classic
         Public Property TabBehavior As TabBehaviorSettings
         Public Property MergeCells As MergeSettings
         Public Property GridLines As GridStyleSettings
+
+        ''' <summary>flexEDNone: no cell can be edited.</summary>
         Public Property Editable As EditableSettings
 
         Private mColumnInfo As String
@@ -688,6 +691,7 @@ Namespace C1.Win.C1FlexGrid.Classic
         Protected Overrides Sub OnCurrentCellChanged(ByVal e As EventArgs)
             MyBase.OnCurrentCellChanged(e)
             Dim n As New CellRange With {.r1 = Row, .c1 = Col}
+            If n.r1 < 1 Then Return
             RaiseEvent AfterRowColChange(Me, New RangeEventArgs(mRC, n))
             mRC = n
         End Sub

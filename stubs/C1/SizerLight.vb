@@ -36,12 +36,12 @@ Namespace C1.Win.C1Sizer
         End Property
 
         Private Sub Take(ByVal p As Control)
-            mSizes(p) = p.ClientSize
+            mSizes(p) = If(TypeOf p Is TabPage AndAlso p.Parent IsNot Nothing, p.Parent.DisplayRectangle.Size, p.ClientSize)
             RemoveHandler p.SizeChanged, AddressOf Fit
             AddHandler p.SizeChanged, AddressOf Fit
             For Each k As Control In p.Controls
                 mBounds(k) = k.Bounds
-                If TypeOf k Is Panel OrElse TypeOf k Is GroupBox OrElse TypeOf k Is TabControl Then Take(k)
+                If TypeOf k Is Panel OrElse TypeOf k Is GroupBox OrElse TypeOf k Is TabControl OrElse TypeOf k Is TabPage Then Take(k)
             Next
         End Sub
 
