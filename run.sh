@@ -21,7 +21,7 @@ psql_su() { su postgres -c "psql -v ON_ERROR_STOP=1 -qtAc \"$1\""; }
 PGPASSWORD=ap103 psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U ap103 -d ap103 -f src/DB/AP103.sql
 if [ -z "$DISPLAY" ]; then
   export DISPLAY=:77
-  pgrep -f "Xvfb :77" >/dev/null || { Xvfb :77 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; }
+  pgrep -f "Xvfb :77" >/dev/null || { rm -f /tmp/.X77-lock /tmp/.X11-unix/X77; Xvfb :77 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; }
 fi
 case "$1" in
   test)

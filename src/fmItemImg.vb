@@ -51,6 +51,6 @@ ErrorHandler:
     End Sub
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

@@ -34,7 +34,7 @@ Public Class fmMenuDisp
         cmdAll.Visible = True
         ItemDisp()
         fgList.HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never
-        ' ShowDialog blocks until a handler calls Hide. The form stays alive, so the public fields
+        ' ShowDialog blocks until a handler closes the form. A closed dialog stays alive, so the fields
         ' still hold the pick afterwards.
         Me.ShowDialog()
 
@@ -267,7 +267,7 @@ L1:
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         On Error Resume Next
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Public Sub New()
@@ -298,7 +298,7 @@ L1:
         TypeNo = Me.fgList.Item(i, 0)
         ItemName = Me.fgList.Item(i, 2)
         mvFlag_OK = "Y"
-        Me.Hide()
+        Me.Close()
 
 L0:
         On Error Resume Next
@@ -324,7 +324,7 @@ L1:
             End If
         Next
         mvItemSelected = "Y"
-        Me.Hide()
+        Me.Close()
 L0:
         On Error Resume Next
         Exit Sub
@@ -411,7 +411,7 @@ L1:
                 Exit Sub
         End Select
 
-        Me.Hide()
+        Me.Close()
 L0:
         On Error Resume Next
         Exit Sub

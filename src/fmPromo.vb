@@ -72,7 +72,7 @@ ErrorHandler:
     End Sub
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>

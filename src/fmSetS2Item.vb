@@ -169,8 +169,8 @@ ErrorHandler:
         Me.ShowDialog()
     End Sub
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
-        ' Hiding ends the ShowDialog call in ShowForm.
-        Me.Hide()
+        ' Closing ends the ShowDialog call in ShowForm (Hide would leave the main window disabled under Mono).
+        Me.Close()
     End Sub
 
     ''' <summary>

@@ -90,7 +90,7 @@ ErrHand:
 
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
-        Me.Hide()
+        Me.Close()
     End Sub
     Public Sub New()
 
@@ -194,7 +194,7 @@ ErrHand:
         frmMsg.ShowMsg(vMsg, 15, False)
         mbOK = True
 
-        Me.Hide()
+        Me.Close()
         Exit Sub
 ErrHand:
         ErrorProc("fmSetCtrlFlag_S2LV_cmdOK_Click")

@@ -19,7 +19,7 @@ Namespace C1.Win.C1Sizer
         End Sub
 
         ''' <summary>True: the form's controls keep their proportions when it is resized. The
-        ''' layout is taken at the end of InitializeComponent.</summary>
+        ''' layout is taken when the form loads.</summary>
         Public Sub SetAutoResize(ByVal form As Form, ByVal value As Boolean)
             mForm = If(value, form, Nothing)
         End Sub
@@ -62,8 +62,10 @@ Namespace C1.Win.C1Sizer
         Private Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         End Sub
 
+        ' The layout is taken when the form loads: the form's ResumeLayout after EndInit scales
+        ' it by font, and a layout taken before would be scaled again by Fit.
         Private Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
-            If mForm IsNot Nothing Then Take(mForm)
+            If mForm IsNot Nothing Then AddHandler mForm.Load, Sub() Take(mForm)
         End Sub
     End Class
 End Namespace
