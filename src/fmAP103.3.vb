@@ -304,6 +304,11 @@ ErrorHandler:
         vSQL = vSQL & " order by itemno "
         FGLoad(fgItem, vSQL)
         fgItem.AutoSize(0, fgItem.Cols - 1)
+        If mvCustItemRemark <> "" Then
+            For lnR As Integer = 1 To fgItem.Rows - 1
+                SplitItemRemark(lnR)
+            Next
+        End If
         ' The reload sorts by itemno, so the last row is the item just added.
         fgItem.Row = fgItem.Rows - 1
 

@@ -541,6 +541,11 @@ ProcError:
             vSQL = vSQL & " order by TypeNo, iTemNo"
         End If
         FGLoad(fgItem, vSQL)
+        If mvCustItemRemark <> "" Then
+            For iRow As Integer = 1 To fgItem.Rows - 1
+                SplitItemRemark(iRow)
+            Next
+        End If
         Exit Sub
 
 ProcError:

@@ -118,7 +118,7 @@ Err_Rtn:
         Dim reader As StreamReader
         Dim blnTrue As Boolean = False
         On Error GoTo Err_Rtn
-        fromPath = "C:\GoBK\OUT.txt"
+        fromPath = "C:\GoBK\Out.txt"
 
         If FileExists(fromPath) = False Then
             Return blnTrue
@@ -126,7 +126,7 @@ Err_Rtn:
 
         toPath = "C:\GoBK\OUT_2.txt"
 
-        ' Reads a copy, so the reader never holds OUT.txt open.
+        ' Reads a copy, so the reader never holds Out.txt open.
         FileCopy(fromPath, toPath)
         readSTR = ""
         reader = New StreamReader(toPath, System.Text.Encoding.Default)

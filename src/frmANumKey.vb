@@ -14,6 +14,7 @@ Public Class frmANumKey
         txtInput.Text = psText
         txtInput.SelectAll()
         Me.ActiveControl = txtInput
+        Me.DialogResult = Windows.Forms.DialogResult.None
         If Me.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return False
         psText = txtInput.Text
         Return True

@@ -14,6 +14,8 @@ Public Class frmCombo
     ''' Picks from the rows already added to fgCode; psCode receives column 0 of the chosen row.
     ''' </summary>
     Public Function PickList(ByRef psCode As String) As Boolean
+        ' Mono keeps the last answer when the window is closed, so it is cleared first.
+        Me.DialogResult = Windows.Forms.DialogResult.None
         If Me.ShowDialog() <> Windows.Forms.DialogResult.OK Or fgCode.Row < 1 Then Return False
         psCode = fgCode(fgCode.Row, 0) & ""
         Return True

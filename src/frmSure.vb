@@ -10,6 +10,7 @@ Public Class frmSure
     Public Function ShowMsg(ByVal psMsg As String, Optional ByVal pvTitle As Object = "", Optional ByVal pvFlag As Object = True) As Boolean
         lblMsg.Text = psMsg
         Me.Text = pvTitle & ""
+        Me.DialogResult = Windows.Forms.DialogResult.None
         Return Me.ShowDialog() = Windows.Forms.DialogResult.Yes
     End Function
 End Class

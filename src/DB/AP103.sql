@@ -1,7 +1,8 @@
 -- AP103 schema (PostgreSQL). Re-runnable: every table is created only when missing.
 -- Names are unquoted, so PostgreSQL keeps them in lower case; FitsRS finds fields by name
 -- without regard to case. RNo is the generated key; FileDate/UpdDate default to the time of
--- the insert, and the program sets UpdDate on every change.
+-- the insert, and the program sets UpdDate on every change. MENUITEM Price2/Price3 default to 0:
+-- the add button writes Price1 only, and copying items reads every price as a number.
 
 CREATE TABLE IF NOT EXISTS MENUTYPE (
     RNo       serial PRIMARY KEY,
@@ -22,8 +23,8 @@ CREATE TABLE IF NOT EXISTS MENUITEM (
     ItemNo    integer,
     ItemName  text,
     Price1    numeric,
-    Price2    numeric,
-    Price3    numeric,
+    Price2    numeric DEFAULT 0,
+    Price3    numeric DEFAULT 0,
     KPType    text,
     OpenCode  text,
     ItemType  text,

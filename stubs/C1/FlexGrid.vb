@@ -341,8 +341,14 @@ Namespace C1.Win.C1FlexGrid.Classic
             Next
         End Sub
 
+        ''' <summary>Removes the row. In list box mode the other rows keep their selection (the
+        ''' current cell moving off the removed row would otherwise select the row it lands on).</summary>
         Public Sub RemoveItem(ByVal row As Integer)
+            Dim sel = MyBase.Rows.Cast(Of DataGridViewRow).Where(Function(g) g.Selected AndAlso g.Index <> row - 1).ToList()
             MyBase.Rows.RemoveAt(row - 1)
+            If mSel <> SelModeSettings.flexSelectionListBox Then Return
+            ClearSelection()
+            sel.ForEach(Sub(g) g.Selected = True)
         End Sub
 
         Public Property ColHidden(ByVal c As Integer) As Boolean
