@@ -694,6 +694,16 @@ Namespace C1.Win.C1FlexGrid.Classic
             MyBase.OnCellEndEdit(e)
         End Sub
 
+        ' Cell text is drawn as it is: an "&" is not taken as a mnemonic prefix.
+        Protected Overrides Sub OnCellPainting(ByVal e As DataGridViewCellPaintingEventArgs)
+            MyBase.OnCellPainting(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse InStr(e.FormattedValue & "", "&") = 0 Then Return
+            e.Paint(e.CellBounds, DataGridViewPaintParts.All And Not DataGridViewPaintParts.ContentForeground)
+            Dim c As Color = If((e.State And DataGridViewElementStates.Selected) <> 0, e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor)
+            TextRenderer.DrawText(e.Graphics, e.FormattedValue & "", e.CellStyle.Font, e.CellBounds, c, TextFormatFlags.NoPrefix Or TextFormatFlags.VerticalCenter)
+            e.Handled = True
+        End Sub
+
         Protected Overrides Sub OnCurrentCellChanged(ByVal e As EventArgs)
             MyBase.OnCurrentCellChanged(e)
             Dim n As New CellRange With {.r1 = Row, .c1 = Col}
