@@ -983,7 +983,7 @@ ErrorHandler:
                 SendKeys.Send("{TAB}")
                 Exit Sub
             Case Keys.N
-                If e.Shift = 2 Then
+                If e.Control Then
                     Dim vBaseItem, vSetItemNo, vItemNo, vRNo
                     Dim I
                     vBaseItem = 0 '第一筆序號

@@ -75,7 +75,7 @@ Public Class StartTests
             For i As Integer = 1 To 60
                 Threading.Thread.Sleep(500)
                 If IO.File.Exists(lsLog) AndAlso New IO.FileInfo(lsLog).Length > lnLog Then
-                    lsNew = IO.File.ReadAllText(lsLog).Substring(CInt(lnLog))
+                    lsNew = Text.Encoding.UTF8.GetString(IO.File.ReadAllBytes(lsLog).Skip(CInt(lnLog)).ToArray())
                     If lsNew.Contains("AP103: U.251113") Then Exit For
                 End If
             Next
