@@ -51,6 +51,15 @@ Public Module Harness
         Return f
     End Function
 
+    ''' <summary>Opens the main window on category piTypeNo and selects the items tab, as the user does.</summary>
+    Public Function OpenItems(ByVal piTypeNo As Integer) As fmAP103
+        Dim f As fmAP103 = OpenMain()
+        f.fgMenu.Row = RowOf(f.fgMenu, 1, CStr(piTypeNo))
+        f.TabPage.SelectedIndex = 1
+        Pump()
+        Return f
+    End Function
+
     Public Function RowOf(ByVal grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal col As Integer, ByVal text As String) As Integer
         For r As Integer = 1 To grid.Rows - 1
             If grid(r, col) = text Then Return r
@@ -73,6 +82,11 @@ Public Module Harness
             Application.DoEvents()
         Next
     End Sub
+
+    ''' <summary>A control and everything inside it (Mono's own dialogs name none of their controls).</summary>
+    Public Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(AllControls(k)))
+    End Function
 
     Public Sub Click(ByVal poForm As Control, ByVal psName As String)
         CType(poForm.Controls.Find(psName, True)(0), Button).PerformClick()

@@ -27,7 +27,7 @@ Public Class ItemButtonTests
         ItemTests.AddItem(724, 1, "T723 A")
         Sql("insert into xxcode (codetype, code, dscp) values ('KPType', 'T72K', 'T723 printer')")
         Dim lsImg As String = IO.Path.Combine(App.Path, "ItemImg", "T723c.png")
-        Dim f As fmAP103 = ItemTests.OpenItems(723)
+        Dim f As fmAP103 = OpenItems(723)
         Try
             Dim g = f.fgItem
             ' Picture: refused without an item code; with one, the picture kept for the code is shown.
@@ -98,7 +98,7 @@ Public Class ItemButtonTests
         ItemTests.AddItem(725, 9, "T725 C", kp:="K2")
         ItemTests.AddItem(726, 20, "T726 X")
         Sql("update menuitem set price1 = 10 where itemname = 'T725 A'")
-        Dim f As fmAP103 = ItemTests.OpenItems(725)
+        Dim f As fmAP103 = OpenItems(725)
         Try
             Dim g = f.fgItem
             ' Row 4 is added by the add button, which leaves Price2/Price3 to the table's default.

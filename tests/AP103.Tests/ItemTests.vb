@@ -6,23 +6,10 @@ Public Class ItemTests
             t & ", " & no & ", '" & name & "', 0, 0, 0, '" & kp & "', 'N', '" & type & "', '" & remark & "', '" & code & "', '', '', '')")
     End Sub
 
-    ''' <summary>Opens the main window on category t and selects the items tab, as the user does.</summary>
-    Friend Shared Function OpenItems(ByVal t As Integer) As fmAP103
-        Dim f As fmAP103 = OpenMain()
-        f.fgMenu.Row = RowOf(f.fgMenu, 1, CStr(t))
-        f.TabPage.SelectedIndex = 1
-        Pump()
-        Return f
-    End Function
-
-    Private Shared Function AllOf(ByVal c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(AllOf(k)))
-    End Function
-
     ''' <summary>Types psText into the dialog's first text box and presses its OK button.</summary>
     Friend Shared Function TypeOK(ByVal psText As String) As Action(Of Form)
         Return Sub(d)
-                   Dim all = AllOf(d)
+                   Dim all = AllControls(d)
                    all.OfType(Of TextBox).First().Text = psText
                    all.OfType(Of Button).First(Function(b) b.Name = "cmdOK" OrElse b.Text = "OK").PerformClick()
                End Sub

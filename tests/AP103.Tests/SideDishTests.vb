@@ -1,25 +1,12 @@
 ''' <summary>Jobs 8 (side dishes, fmSetS2Item) and 9 (side-dish tiers, frmSetS2_LV), with the group
 ''' numbering of fmSetS2Item and the tier string of frmSetS2_LV.</summary>
 Public Class SideDishTests
-    ''' <summary>Opens the main window on the items of category piTypeNo.</summary>
-    Private Shared Function OpenItems(ByVal piTypeNo As Integer) As fmAP103
-        Dim f As fmAP103 = OpenMain()
-        f.fgMenu.Row = RowOf(f.fgMenu, 1, CStr(piTypeNo))
-        f.TabPage.SelectedIndex = 1
-        Pump()
-        Return f
-    End Function
-
     ''' <summary>Presses the button captioned psText (Mono's own dialogs name none).</summary>
     Private Shared Sub Press(ByVal c As Control, ByVal psText As String)
-        Dim b As Button = FindAll(c).OfType(Of Button).First(Function(k) k.Text = psText)
+        Dim b As Button = AllControls(c).OfType(Of Button).First(Function(k) k.Text = psText)
         b.PerformClick()
         Pump()
     End Sub
-
-    Private Shared Function FindAll(ByVal c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(FindAll(k)))
-    End Function
 
     ''' <summary>Clicks a grid cell with the mouse over it, as the user does.</summary>
     Private Shared Sub ClickCell(ByVal g As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal r As Integer, ByVal c As Integer)
@@ -144,7 +131,7 @@ Public Class SideDishTests
             f.fgItem.Row = RowOf(f.fgItem, 3, "T741 set2")
             Answer("fmSetS2Item", Sub(d)
                                       Answer("Form", Sub(b)
-                                                         FindAll(b).OfType(Of TextBox).First.Text = ">(L)"
+                                                         AllControls(b).OfType(Of TextBox).First.Text = ">(L)"
                                                          Press(b, "OK")
                                                      End Sub)
                                       Click(d, "cmdPasteS2")
