@@ -20,6 +20,6 @@ Module bmADODB
     ''' for the callers and not used.
     ''' </summary>
     Public Sub WriteAPLog(ByVal psProgram As String, ByVal psTitle As String, ByVal psMessage As String, Optional ByVal poExtra As Object = Nothing)
-        WriteText(Format(Now, "yyyy/MM/dd HH:mm:ss") & " " & gUserID & " " & psProgram & " [" & psTitle & "] " & psMessage, gLOGFile)
+        WriteLog(gUserID & " " & psProgram & " [" & psTitle & "] " & psMessage)
     End Sub
 End Module

@@ -16,10 +16,13 @@ Public Class fmItemImg
         Me.ShowDialog()
     End Sub
 
+    ' The picture folder beside the program, made when missing.
+    Private Function ImgDir() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(App.Path, "ItemImg")).FullName
+    End Function
+
     Private Function ImgFiles() As String()
-        Dim vDir As String = IO.Path.Combine(App.Path, "ItemImg")
-        IO.Directory.CreateDirectory(vDir)
-        Return IO.Directory.GetFiles(vDir, msItemCode & ".*")
+        Return IO.Directory.GetFiles(ImgDir(), msItemCode & ".*")
     End Function
 
     ' Read through a copy in memory so the kept file stays free to be replaced.
@@ -36,7 +39,7 @@ Public Class fmItemImg
         For Each vFile As String In ImgFiles()
             IO.File.Delete(vFile)
         Next
-        IO.File.Copy(psFile, IO.Path.Combine(App.Path, "ItemImg", msItemCode & IO.Path.GetExtension(psFile)))
+        IO.File.Copy(psFile, IO.Path.Combine(ImgDir(), msItemCode & IO.Path.GetExtension(psFile)))
         picImg.Image = vImg
     End Sub
 
