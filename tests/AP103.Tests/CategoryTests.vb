@@ -3,7 +3,7 @@ Public Class CategoryTests
     ''' <summary>Presses the OK button of the colour dialog after setting its colour.</summary>
     Private Shared Sub PickColour(ByVal f As fmAP103, ByVal c As Drawing.Color)
         f.ColorDialog1.Color = c
-        Answer("DialogForm", Sub(d) d.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+        Answer("DialogForm", Sub(d) Press(d, "OK"))
     End Sub
 
     <Fact>

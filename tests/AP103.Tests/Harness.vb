@@ -93,6 +93,25 @@ Public Module Harness
         Pump()
     End Sub
 
+    ''' <summary>Presses the button captioned psText (Mono's own dialogs name none).</summary>
+    Public Sub Press(ByVal c As Control, ByVal psText As String)
+        AllControls(c).OfType(Of Button).First(Function(k) k.Text = psText).PerformClick()
+        Pump()
+    End Sub
+
+    ''' <summary>Picks the row of psCode in the frmCombo list and presses OK; the codes listed go to
+    ''' poCodes when given.</summary>
+    Public Function PickCode(ByVal psCode As String, Optional ByVal poCodes As List(Of String) = Nothing) As Action(Of Form)
+        Return Sub(d)
+                   Dim k = CType(d.Controls.Find("fgCode", True)(0), C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
+                   For r As Integer = 1 To k.Rows - 1
+                       If poCodes IsNot Nothing Then poCodes.Add(k(r, 0))
+                   Next
+                   k.Row = RowOf(k, 0, psCode)
+                   Click(d, "cmdOK")
+               End Sub
+    End Function
+
     ''' <summary>What the dialogs showed and how they were answered, in order.</summary>
     Public Seen As New List(Of String)
     Private ReadOnly mAnswers As New Queue(Of KeyValuePair(Of String, Action(Of Form)))

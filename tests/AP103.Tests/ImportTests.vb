@@ -26,13 +26,8 @@ Public Class ImportTests
     ''' <summary>Mono's file dialog is a form: type the name into its file-name box and press Open.</summary>
     Private Shared Sub AnswerFile(ByVal path As String)
         Answer("DialogForm", Sub(d)
-                                 Dim all As New List(Of Control)({d})
-                                 For i As Integer = 0 To Integer.MaxValue
-                                     If i >= all.Count Then Exit For
-                                     all.AddRange(all(i).Controls.Cast(Of Control))
-                                 Next
-                                 all.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                 all.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                 AllControls(d).OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                 Press(d, "Open")
                              End Sub)
     End Sub
 

@@ -1,18 +1,5 @@
 ''' <summary>Job 7: the buttons under the items grid.</summary>
 Public Class ItemButtonTests
-    ''' <summary>Picks the row of psCode in the frmCombo list and presses OK; the codes listed go to
-    ''' poCodes when given.</summary>
-    Private Shared Function Pick(ByVal psCode As String, Optional ByVal poCodes As List(Of String) = Nothing) As Action(Of Form)
-        Return Sub(d)
-                   Dim k = CType(d.Controls.Find("fgCode", True)(0), C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
-                   For r As Integer = 1 To k.Rows - 1
-                       If poCodes IsNot Nothing Then poCodes.Add(k(r, 0))
-                   Next
-                   k.Row = RowOf(k, 0, psCode)
-                   Click(d, "cmdOK")
-               End Sub
-    End Function
-
     Private Shared Function Item(ByVal psCols As String, ByVal psName As String) As String
         Return Scalar("select concat_ws('|', " & psCols & ") from menuitem where itemname = '" & psName & "' order by typeno limit 1")
     End Function
@@ -48,10 +35,10 @@ Public Class ItemButtonTests
             Assert.Equal("T723 B (T723c) 3", lsTitle)
             ' Item type and kitchen printer pickers; the printers are xxCode's KPType codes, then DO and NI.
             g.Row = 1
-            Answer("frmCombo", Pick("S1"))
+            Answer("frmCombo", PickCode("S1"))
             Click(f, "cmdSetItemType")
             Dim loCodes As New List(Of String)
-            Answer("frmCombo", Pick("T72K", loCodes))
+            Answer("frmCombo", PickCode("T72K", loCodes))
             Click(f, "cmdSetKPType")
             Assert.Contains("T72K", loCodes)
             Assert.Equal("DO|NI", String.Join("|", loCodes.Skip(loCodes.Count - 2)))
@@ -120,7 +107,7 @@ Public Class ItemButtonTests
             For r As Integer = 1 To 4
                 g.IsSelected(r) = r = 1 Or r = 4
             Next
-            Answer("frmCombo", Pick("726"))
+            Answer("frmCombo", PickCode("726"))
             ' Mono's InputBox is a plain Form (class "Form") with one text box and an OK button.
             Answer("Form", ItemTests.TypeOK(">(L)"))
             AnswerClick("frmSure", "cmdNo")

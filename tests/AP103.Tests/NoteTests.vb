@@ -10,14 +10,6 @@ Public Class NoteTests
         Return String.Join(",", s)
     End Function
 
-    Private Shared Sub Pick(ByVal typeNo As String)
-        Answer("frmCombo", Sub(d)
-                               Dim c As frmCombo = d
-                               c.fgCode.Row = RowOf(c.fgCode, 0, typeNo)
-                               Click(c, "cmdOK")
-                           End Sub)
-    End Sub
-
     Private Shared Sub SelectOnly(ByVal grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal ParamArray rows() As Integer)
         For r As Integer = 1 To grid.Rows - 1
             grid.IsSelected(r) = rows.Contains(r)
@@ -59,11 +51,11 @@ Public Class NoteTests
             Assert.Equal("1:T760 n1,1:T760 n1,1:T760 n1", Notes("typeno in (762, 763, 764) and itemnote = 'T760 n1'"))
             Assert.Equal("5:T760 n1", Notes("typeno = 761"))
             ' All notes replace those of 763; the selected ones are added to 764.
-            Pick("763")
+            Answer("frmCombo", PickCode("763"))
             Click(f, "cmdCopyType")
             Assert.Equal("1:T760 n1,2:T760 n2", Notes("typeno = 763"))
             SelectOnly(f.fgNote, 2)
-            Pick("764")
+            Answer("frmCombo", PickCode("764"))
             Click(f, "cmdCopyItems")
             Assert.Equal("1:T760 n1,2:T760 n2", Notes("typeno = 764"))
             AllAnswered()

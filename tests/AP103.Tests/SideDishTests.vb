@@ -1,13 +1,6 @@
 ''' <summary>Jobs 8 (side dishes, fmSetS2Item) and 9 (side-dish tiers, frmSetS2_LV), with the group
 ''' numbering of fmSetS2Item and the tier string of frmSetS2_LV.</summary>
 Public Class SideDishTests
-    ''' <summary>Presses the button captioned psText (Mono's own dialogs name none).</summary>
-    Private Shared Sub Press(ByVal c As Control, ByVal psText As String)
-        Dim b As Button = AllControls(c).OfType(Of Button).First(Function(k) k.Text = psText)
-        b.PerformClick()
-        Pump()
-    End Sub
-
     ''' <summary>Clicks a grid cell with the mouse over it, as the user does.</summary>
     Private Shared Sub ClickCell(ByVal g As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal r As Integer, ByVal c As Integer)
         g.Row = r : g.Col = c
