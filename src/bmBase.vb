@@ -80,10 +80,12 @@ Module bmBase
     End Function
 
     ''' <summary>
-    ''' Val that reads Nothing, DBNull and "" as 0.
+    ''' The number of numeric text (thousands separators allowed, as IsNumeric accepts them);
+    ''' Nothing, DBNull and "" give 0, and other text is read as Val reads it.
     ''' </summary>
     Public Function ValFS(ByVal pvValue As Object) As Double
         If pvValue Is Nothing OrElse IsDBNull(pvValue) Then Return 0
+        If IsNumeric(pvValue) Then Return CDbl(pvValue)
         Return Val(pvValue)
     End Function
 

@@ -36,19 +36,19 @@ Public Class ItemTests
             Assert.Equal(4, g.Rows)
             Assert.Equal(3, g.Row)
             Assert.Equal("品項3", Scalar("select itemname from menuitem where typeno = 720 and itemno = 3"))
-            ' Cell edits: a price must be a number, KPType is upper-cased, ItemType has at most 2
-            ' characters, a remark part is saved joined with the others.
+            ' Cell edits: a price must be a number (1,012.5 is saved as 1012.5), KPType is upper-cased,
+            ' ItemType has at most 2 characters, a remark part is saved joined with the others.
             Dim rno As String = g(1, 0)
             Answer("MessageBoxForm")
             EditCell(g, 1, 4, "abc")
-            EditCell(g, 1, 4, "12.5")
+            EditCell(g, 1, 4, "1,012.5")
             EditCell(g, 1, 7, "k2")
             AnswerClick("frmMsg", "cmdOK")
             EditCell(g, 1, 9, "ABC")
             EditCell(g, 1, 9, "S1")
             EditCell(g, 1, 17, "Ice")
-            Assert.Equal("12.5|K2|S1|N|L|Ice", g(1, 4) & "|" & g(1, 7) & "|" & g(1, 9) & "|" & g(1, 10) & "|" & g(1, 16) & "|" & g(1, 17))
-            Assert.Equal("12.5|K2|S1|N/L/Ice/", Scalar("select concat_ws('|', price1, kptype, itemtype, remark) from menuitem where rno = " & rno))
+            Assert.Equal("1,012.5|K2|S1|N|L|Ice", g(1, 4) & "|" & g(1, 7) & "|" & g(1, 9) & "|" & g(1, 10) & "|" & g(1, 16) & "|" & g(1, 17))
+            Assert.Equal("1012.5|K2|S1|N/L/Ice/", Scalar("select concat_ws('|', price1, kptype, itemtype, remark) from menuitem where rno = " & rno))
             ' A type change moves the item and, when confirmed, its order lines.
             AnswerClick("frmSure", "cmdYes")
             EditCell(g, 2, 1, "721")
