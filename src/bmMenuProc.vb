@@ -309,6 +309,8 @@ ErrorHand:
                 typeNoLoc = -1
                 ctrlFlagLoc = -1
                 typeNameLoc = -1
+                itemNameLoc = 0
+                itemTypeLoc = 0
                 cmLine_Arr = Split(valstr, ",")
 
 

@@ -34,7 +34,8 @@ Public Class ImportTests
     <Fact>
     Public Sub LoadButtonsReadTheChosenFiles()
         Clean(760)
-        Dim tc As String = WriteFile("TC760.txt", "TABLECSV,MENUTYPE", "TypeNo,TypeName", "760,T760 cat", "TABLECSV,MENUITEM", "TypeNo,ItemNo,ItemName,Price1,Price2,Price3", "760,1,T760 tea,30,0,0")
+        Dim tc As String = WriteFile("TC760.txt", "TABLECSV,MENUTYPE", "TypeNo,TypeName", "760,T760 cat", "TABLECSV,MENUITEM", "TypeNo,ItemNo,ItemName,Price1,Price2,Price3,ItemType", "760,1,T760 tea,30,0,0,",
+                                     "TABLECSV,menunote", "TypeNo,ListNo,ItemNote,Remark", "760,1,T760 less salt,", "760,2,T760 no egg,")
         Dim pc As String = WriteFile("PC760.txt", PCHead, "760,1,T760 tea,,45,0,0,K1,,,,,")
         Dim f As fmAP103 = OpenMain()
         Try
@@ -43,6 +44,7 @@ Public Class ImportTests
             Click(f, "cmdLoadTCFile")
             Assert.True(RowOf(f.fgMenu, 1, "760") > 0)
             Assert.Equal("1|T760 tea|30|0|0|", Items(760))
+            Assert.Equal("1|T760 less salt|;2|T760 no egg|", Dump("select listno, itemnote, remark from menunote where typeno = 760 order by listno"))
             AnswerFile(pc)
             AnswerClick("frmSure", "cmdYes")
             Click(f, "cmdLoadPCFile")
