@@ -41,15 +41,16 @@ Public Class MENUITEM
     End Function
 
     ''' <summary>
-    ''' Rewrites every field of the row whose key is RNo and stamps UpdDate. Returns False, logged,
-    ''' when the update fails.
+    ''' Rewrites every field of the row whose key is RNo and stamps UpdDate; an ImgFile left unset
+    ''' (Nothing) keeps the stored one. Returns False, logged, when the update fails.
     ''' </summary>
     Public Function Update(ByVal poConn As FitsConnection) As Boolean
         Try
             Dim loValues As New List(Of Object)(Values())
+            If ImgFile Is Nothing Then loValues(13) = Nothing
             loValues.Add(CInt(ValFS(RNo)))
             poConn.ExecuteParams("UPDATE MENUITEM SET TypeNo = @p0, ItemNo = @p1, ItemName = @p2, Price1 = @p3, Price2 = @p4, Price3 = @p5, KPType = @p6, OpenCode = @p7," &
-                                 " ItemType = @p8, ItemCode = @p9, Remark = @p10, CtrlFlag = @p11, AvailTime = @p12, ImgFile = @p13, UpdDate = " & poConn.GetDateString &
+                                 " ItemType = @p8, ItemCode = @p9, Remark = @p10, CtrlFlag = @p11, AvailTime = @p12, ImgFile = COALESCE(@p13, ImgFile), UpdDate = " & poConn.GetDateString &
                                  " WHERE RNo = @p14", 0, loValues.ToArray())
             Return True
         Catch

@@ -45,10 +45,13 @@ Public Class ImportTests
             Assert.True(RowOf(f.fgMenu, 1, "760") > 0)
             Assert.Equal("1|T760 tea|30|0|0|", Items(760))
             Assert.Equal("1|T760 less salt|;2|T760 no egg|", Dump("select listno, itemnote, remark from menunote where typeno = 760 order by listno"))
+            ' A price-change file without the picture column keeps the item's colour.
+            Sql("update menuitem set imgfile = '&H00FF00' where typeno = 760")
             AnswerFile(pc)
             AnswerClick("frmSure", "cmdYes")
             Click(f, "cmdLoadPCFile")
             Assert.Equal("1|T760 tea|45|0|0|", Items(760))
+            Assert.Equal("&H00FF00", Scalar("select imgfile from menuitem where typeno = 760"))
             AllAnswered()
         Finally
             f.Dispose()
@@ -74,6 +77,10 @@ Public Class ImportTests
             Assert.Equal("異動品項數: 2", msg)
             Assert.Equal("8|T760 c|1|0|0|T760C;101|T760 a|11|2|3|;102|T760 b|1|0|0|;103|T760 new|7|0|0|;950|T760 hid|1|0|0|", Items(760))
             Assert.Equal("0", Scalar("select count(*) from menuitem where itemname in ('T779 x', 'T760 short')"))
+            ' A 14th column is written to ImgFile, "" included.
+            Sql("update menuitem set imgfile = '&H00FFFF' where typeno = 760")
+            Assert.True(ProcPCfile(WriteFile("PC760.txt", PCHead & ",ImgFile", "760,101,T760 a,,11,2,3,K1,,,,,,&H0000FF", "760,102,T760 b,,1,0,0,,,,,,,"), msg))
+            Assert.Equal("&H0000FF|", Scalar("select string_agg(imgfile, '|' order by itemno) from menuitem where itemname in ('T760 a', 'T760 b')"))
             ' TALNONOR: an item code rewrites name and prices of every row with that code.
             gvCustApp = "TALNONOR"
             Assert.True(ProcPCfile(WriteFile("PC760.txt", PCHead, "760,8,T760 d,,5,6,7,,,T760C,,,"), msg))
