@@ -61,13 +61,17 @@ CREATE TABLE IF NOT EXISTS MATUSAGE (
     ItemName  text
 );
 
--- Code lists, e.g. CodeType 'KPType' lists the kitchen printers.
+-- Code lists, e.g. CodeType 'KPType' lists the kitchen printers. CodeType compares without
+-- regard to case (citext): the forms ask for 'KPType' and 'KPTYPE'. The ALTER changes a
+-- database loaded before this.
+CREATE EXTENSION IF NOT EXISTS citext;
 CREATE TABLE IF NOT EXISTS xxCode (
     RNo       serial PRIMARY KEY,
-    CodeType  text,
+    CodeType  citext,
     Code      text,
     Dscp      text
 );
+ALTER TABLE xxCode ALTER COLUMN CodeType TYPE citext;
 
 -- Per-store switches read with GetParamValue (CustItemRemark, CalcPromo, Win10ConvJP).
 CREATE TABLE IF NOT EXISTS xxParam (

@@ -20,15 +20,17 @@ Public Class SideDishTests
     End Function
 
     ''' <summary>Job 8: refused for a plain item; for a set item: add (a new group, one past the
-    ''' highest side-dish group), cell edits, quantity, kitchen printer, printing off, copy down,
-    ''' colour, renumber and delete, each written to MENUITEM.</summary>
+    ''' highest side-dish group), cell edits, quantity, kitchen printer (xxCode's KPType codes),
+    ''' printing off, copy down, colour, renumber and delete, each written to MENUITEM.</summary>
     <Fact>
     Public Sub SideDishesAddEditAndButtons()
         Clean(740)
+        Sql("delete from xxcode where code = 'T74K'")
+        Sql("insert into xxcode (codetype, code, dscp) values ('KPType', 'T74K', 'T740 printer')")
         Sql("insert into menutype (typeno, typename) values (740, 'T740 cat')")
         Sql("insert into menuitem (typeno, itemno, itemname, itemtype) values (740, 1, 'T740 set', 'S1'), (740, 2, 'T740 soup', '')")
         Dim f As fmAP103 = OpenItems(740)
-        Dim lsKP As String = "", lsRow2 As String = "", lsMsg As String = ""
+        Dim lsRow2 As String = "", lsMsg As String = "", loCodes As New List(Of String)
         Try
             f.fgItem.Row = RowOf(f.fgItem, 3, "T740 soup")
             Answer("frmSure")
@@ -58,12 +60,7 @@ Public Class SideDishTests
                                       Answer("DialogForm", Sub(c) Press(c, "OK"))
                                       Click(d, "cmdAutoSetColor")
                                       g.Row = 2
-                                      Answer("frmCombo", Sub(c)
-                                                             Dim k As frmCombo = c
-                                                             k.fgCode.Row = k.fgCode.Rows - 1
-                                                             lsKP = k.fgCode(k.fgCode.Row, 0)
-                                                             Click(c, "cmdOK")
-                                                         End Sub)
+                                      Answer("frmCombo", PickCode("T74K", loCodes))
                                       Click(d, "cmdAutoSetKPtype")
                                       Click(d, "cmdS2KPtype")
                                       g.IsSelected(1) = True
@@ -77,10 +74,12 @@ Public Class SideDishTests
             Click(f, "cmdSetS2")
             AllAnswered()
             Assert.Equal("請輸入正確數字..", lsMsg)
-            Assert.Equal(liGroup & "|6|附餐品項-2|15|-" & lsKP & "|||", lsRow2)
+            Assert.Equal(Scalar("select string_agg(code, '|' order by code) from xxcode where codetype = 'KPType'"), String.Join("|", loCodes))
+            Assert.Equal(liGroup & "|6|附餐品項-2|15|-T74K|||", lsRow2)
             Assert.Equal(liGroup & "|5|T740 A|15|K3|Q3||&H0000FF", Row("remark = 'T740 set'"))
         Finally
             f.Dispose()
+            Sql("delete from xxcode where code = 'T74K'")
             Clean(740)
         End Try
     End Sub
