@@ -355,9 +355,9 @@ ErrorHand:
                     End If
                 Next
 
-                ' Reads the first data row so that it is handled in this same pass.
-                valstr = objReader.ReadLine()
-                cmLine_Last = cmLine_Last + 1
+                ' The first data row is read at the top of the loop, so a section with no rows
+                ' ends at the next marker line or at the end of the file.
+                Continue Do
             End If
 
 

@@ -114,6 +114,11 @@ Public Class ImportTests
             Assert.Equal("2|T760 ""q""|-12.5|S1|T760 r|1e3", Scalar("select itemno || '|' || itemname || '|' || price1 || '|' || itemtype || '|' || remark || '|' || itemcode from menuitem where typeno = 760"))
             Assert.Equal("0", Scalar("select count(*) from menuitem where itemname in ('T760 side', 'T761 a', 'T760 old')"))
             Assert.Equal("0", Scalar("select count(*) from menunote where typeno = 761"))
+            ' A section with no data rows ends at the next marker line or at the end of the file.
+            Assert.True(ProcTCfile(WriteFile("TC760.txt", "TABLECSV,menutype", "TypeNo,TypeName", "TABLECSV,menuitem", "TypeNo,ItemNo,ItemName", "762,1,T762 a",
+                                             "TABLECSV,menunote", "TypeNo,ListNo,ItemNote"), msg))
+            Assert.Equal("異動類別數: 0", msg)
+            Assert.Equal("1|T762 a", Scalar("select string_agg(itemno || '|' || itemname, ';') from menuitem where typeno = 762"))
             ' A column name that is not a plain name stops the run.
             Assert.False(ProcTCfile(WriteFile("TC760.txt", "TABLECSV,MENUTYPE", "TypeNo,TypeName;drop", "762,T762"), msg))
             Assert.Equal("0", Scalar("select count(*) from menutype where typeno = 762"))
