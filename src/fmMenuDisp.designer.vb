@@ -197,6 +197,7 @@ Partial Class fmMenuDisp
         '
         'Timer1
         '
+        Me.Timer1.Enabled = True
         '
         'C1SizerLight1
         '

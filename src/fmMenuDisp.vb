@@ -38,8 +38,8 @@ Public Class fmMenuDisp
         ' still hold the pick afterwards.
         Me.ShowDialog()
 
-        ' The result depends on mvItemSelected, not on OK. Cancel does not clear it, so toggling
-        ' any row and then cancelling still returns True.
+        ' The result depends on mvItemSelected, not on OK. Cancel clears it, so toggling rows and
+        ' then cancelling returns False.
         If mvItemSelected = "Y" Then
             SelectItem = True
         End If
@@ -64,6 +64,7 @@ L1:
 
         Const C_METHOD As String = "SelectType"
         SelectType = False
+        mvFlag_OK = ""
         Dim mvRS As FitsRS
         Dim aWork, mWork As Object
 
@@ -94,8 +95,8 @@ L1:
         Me.Tag = C_METHOD
         Me.ShowDialog()
 
-        ' SelectType reports a choice only when mvFlag_OK is "Y". That flag is set only in
-        ' cmdOK_Click.
+        ' SelectType reports a choice only when mvFlag_OK is "Y". That flag is set by OK or by a
+        ' click on a type row.
         If mvFlag_OK = "" Then
             Exit Function
         End If
@@ -115,6 +116,7 @@ L0:
 
         Const C_METHOD As String = "SelectOneItem"
         SelectOneItem = False
+        mvFlag_OK = ""
 
         Me.Tag = C_METHOD
 
@@ -123,8 +125,8 @@ L0:
         fgList.HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never
         Me.ShowDialog()
 
-        ' The OK button must have been pressed, and a row must also have been clicked, for this to
-        ' return True.
+        ' A click on an item row sets both flags and closes the dialog. OK alone leaves
+        ' mvItemSelected empty, so it returns False.
         If mvFlag_OK = "" Then
             Exit Function
         End If
@@ -267,6 +269,7 @@ L1:
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         On Error Resume Next
+        mvItemSelected = ""
         Me.Close()
     End Sub
 
@@ -297,6 +300,8 @@ L1:
         If Me.fgList.RowData(i) = "X" Then Exit Sub '不能選TypeRow
         TypeNo = Me.fgList.Item(i, 0)
         ItemName = Me.fgList.Item(i, 2)
+        mvTypeNo = Me.fgList.Item(i, 0)
+        mvTypeName = Me.fgList.Item(i, 1)
         mvFlag_OK = "Y"
         Me.Close()
 
@@ -379,17 +384,19 @@ L1:
         End If
 
         ' Tag holds the name of the Select method that opened the dialog. These case strings must
-        ' match those C_METHOD values exactly, or a click falls through to Hide without recording
+        ' match those C_METHOD values exactly, or a click falls through to Close without recording
         ' a pick.
         Select Case Tag
             Case "SelectOneItem"
                 TypeNo = Me.fgList.Item(i, 0)
                 ItemName = Me.fgList.Item(i, 2)
                 mvItemSelected = "Y"
+                mvFlag_OK = "Y"
 
             Case "SelectType"
                 mvTypeNo = Me.fgList.Item(i, 0)
                 mvTypeName = Me.fgList.Item(i, 1)
+                mvFlag_OK = "Y"
 
             Case "SelectItem"
                 TypeNo = Me.fgList.Item(i, 0)

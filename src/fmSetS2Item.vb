@@ -483,8 +483,8 @@ ErrorHandler:
             Else
                 oS2.ItemName = vMenuName & oS2.ItemName
             End If
-            ' A non-numeric item number throws here and ends the paste through ErrorHandler.
-            oS2.ItemNo = CLng(vOptions(0))
+            ' Pasted rows take the group's next free numbers, not the copied ones.
+            oS2.ItemNo = vk
             oS2.Remark = msS1Name
             oS2.TypeNo = vTypeNo
             oS2.OpenCode = "N"

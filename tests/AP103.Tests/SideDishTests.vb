@@ -86,8 +86,10 @@ Public Class SideDishTests
 
     ''' <summary>Job 8 with the group numbering: the form lists the item's side dishes; add and pick
     ''' from the menu join the highest group in the list (add: next number in the group; pick: the
-    ''' row count); copy writes the selected rows to a file and paste adds them, renamed, to another
-    ''' item (an empty list: one past the highest group in MENUITEM), keeping their numbers.</summary>
+    ''' row count; a cancelled pick adds nothing); copy writes the selected rows to a file and paste
+    ''' adds them, renamed, to another item (an empty list: one past the highest group in MENUITEM)
+    ''' with the group's next free numbers. The picker's single-pick modes: a click or OK picks,
+    ''' and Cancel after an earlier pick picks nothing.</summary>
     <Fact>
     Public Sub SideDishGroupsCopyPasteAndPick()
         Clean(741)
@@ -103,13 +105,15 @@ Public Class SideDishTests
                                       Dim g = CType(d, fmSetS2Item).fgItem
                                       liListed = g.Rows - 1
                                       Click(d, "cmdAddS2")
-                                      Answer("fmMenuDisp", Sub(m)
-                                                               Dim l = CType(m, fmMenuDisp).fgList
-                                                               ClickCell(l, RowOf(l, 0, "741"), 0)
-                                                               ClickCell(l, RowOf(l, 2, "T741 tea"), 2)
-                                                               Click(m, "cmdOK")
-                                                           End Sub)
-                                      Click(d, "cmdSelectS2")
+                                      For Each lsButton As String In {"cmdCancel", "cmdOK"}
+                                          Answer("fmMenuDisp", Sub(m)
+                                                                   Dim l = CType(m, fmMenuDisp).fgList
+                                                                   ClickCell(l, RowOf(l, 0, "741"), 0)
+                                                                   ClickCell(l, RowOf(l, 2, "T741 tea"), 2)
+                                                                   Click(m, lsButton)
+                                                               End Sub)
+                                          Click(d, "cmdSelectS2")
+                                      Next
                                       g.Row = RowOf(g, 3, "T741 egg")
                                       g.IsSelected(RowOf(g, 3, "T741 rice")) = True
                                       Click(d, "cmdCopyS2")
@@ -119,6 +123,7 @@ Public Class SideDishTests
             Assert.Equal(2, liListed)
             Assert.Equal("10000|5|附餐品項-5|0|K|||", Row("remark = 'T741 set' and itemname like '附餐%'"))
             Assert.Equal("10000|4|T741 tea|0|K2|Q1||&H00FF00", Row("remark = 'T741 set' and itemname = 'T741 tea'"))
+            Assert.Equal("1", Scalar("select count(*) from menuitem where remark = 'T741 set' and itemname = 'T741 tea'"))
             Dim liGroup As Integer = CInt(Scalar("select max(typeno) from menuitem where typeno > 2101")) + 1
             f.fgItem.Row = RowOf(f.fgItem, 3, "T741 set2")
             Answer("fmSetS2Item", Sub(d)
@@ -130,8 +135,30 @@ Public Class SideDishTests
                                       Click(d, "cmdExit")
                                   End Sub)
             Click(f, "cmdSetS2")
+            Dim loPick As fmMenuDisp = AP103.My.MyProject.Forms.fmMenuDisp, loType As Object = Nothing, loName As Object = Nothing
+            For Each lsButton As String In {"cmdOK", "", "cmdCancel"}
+                Answer("fmMenuDisp", Sub(m)
+                                         Dim l = CType(m, fmMenuDisp).fgList
+                                         If lsButton = "" Then
+                                             ClickCell(l, RowOf(l, 0, "741"), 1)
+                                         Else
+                                             l.Row = RowOf(l, 0, "741")
+                                             Click(m, lsButton)
+                                         End If
+                                     End Sub)
+                loType = Nothing : loName = Nothing
+                Assert.Equal(lsButton <> "cmdCancel", loPick.SelectType(loType, loName))
+                Assert.Equal(If(lsButton = "cmdCancel", "|", "741|T741 cat"), loType & "|" & loName)
+            Next
+            Answer("fmMenuDisp", Sub(m)
+                                     Dim l = CType(m, fmMenuDisp).fgList
+                                     ClickCell(l, RowOf(l, 0, "741"), 0)
+                                     ClickCell(l, RowOf(l, 2, "T741 tea"), 2)
+                                 End Sub)
+            Assert.True(loPick.SelectOneItem())
+            Assert.Equal("741|T741 tea", loPick.TypeNo & "|" & loPick.ItemName)
             AllAnswered()
-            Assert.Equal(liGroup & "|7|T741 egg(L)|0|K1|Q1|B|;" & liGroup & "|4|T741 rice(L)|0|K1|Q2|A|&H00FFFF",
+            Assert.Equal(liGroup & "|1|T741 egg(L)|0|K1|Q1|B|;" & liGroup & "|2|T741 rice(L)|0|K1|Q2|A|&H00FFFF",
                          Scalar("select string_agg(concat_ws('|', typeno, itemno, itemname, price1, kptype, itemtype, ctrlflag, imgfile), ';' order by itemname) from menuitem where remark = 'T741 set2'"))
         Finally
             f.Dispose()
