@@ -74,7 +74,7 @@ Public Class frmSetS2_LV
         Me.WindowState = FormWindowState.Normal
         CCenterForm(Me)
         DoEvents()
-        ' This blocks until a button hides the form. Hide keeps the instance alive for the next
+        ' This blocks until a button closes the form. A closed dialog stays alive for the next
         ' ShowPick.
         Me.ShowDialog()
         pvSetLV = mvSetLV
@@ -84,6 +84,7 @@ Public Class frmSetS2_LV
         Exit Function
 ErrHand:
         ErrorProc("frmSetS2_LV_ShowPick")
+        Exit Function
         Resume Next
     End Function
 
@@ -198,6 +199,7 @@ ErrHand:
         Exit Sub
 ErrHand:
         ErrorProc("fmSetCtrlFlag_S2LV_cmdOK_Click")
+        Exit Sub
         Resume Next
     End Sub
 
