@@ -27,7 +27,7 @@ Partial Public Class fmAP103
 
         Dim sFileName As String
 
-        ' Layout is frozen while the grids are set up and is released at the end of initForm.
+        ' Layout is frozen while the grids are set up and is released at EndRtn, even after an error.
         C1SizerLight1.Enabled = False
         Me.Cursor = Cursors.WaitCursor
         DoEvents()
@@ -308,11 +308,11 @@ Partial Public Class fmAP103
             moConvJP = New cmConvJP
         End If
 
-        C1SizerLight1.Enabled = True
-
         Call SetDispPM(Me)
 EndRtn:
         On Error Resume Next
+        C1SizerLight1.Enabled = True
+        Cursor = Cursors.Default
         Exit Sub
 
 ErrorHandler:

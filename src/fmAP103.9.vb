@@ -75,7 +75,7 @@ Err_Rtn:
             GoTo Exit_Err_Rtn
         End If
         reader = New StreamReader(fromPath, System.Text.Encoding.UTF8)
-        readSTR = reader.ReadLine
+        readSTR = reader.ReadLine & ""
         ' NUL characters are stripped before the line is logged and split.
         readSTR = readSTR.Replace(Chr(0), "")
         Call WriteLog(gPOSID + " " + "Out.txt" + ":" + readSTR)
@@ -137,7 +137,7 @@ Err_Rtn:
                 Exit Do
             End If
         Loop
-        If readSTR = "" Then
+        If readSTR.Trim = "" Then
             GoTo Exit_Err_Rtn
         End If
         blnTrue = True
