@@ -32,8 +32,8 @@ Partial Public Class fmAP103
                 iItemNo += 1
                 ' Line layout: sequence, name (col 3), three zeros, col 7, empty, item code,
                 ' empty, image file, e.g. "1,Tea,0,0,0,K1,,A01,,tea.jpg".
-                sText = iItemNo & "," & fgItem(i, 3) & ",0,0,0,"
-                sText = sText & fgItem(i, 7) & "," & "" & "," & fgItem(i, FGITEM_ItemCode) & _
+                sText = iItemNo & "," & fgItem(i, FGITEM_ItemName) & ",0,0,0,"
+                sText = sText & fgItem(i, FGITEM_KPType) & "," & "" & "," & fgItem(i, FGITEM_ItemCode) & _
                                 ",," & fgItem(i, FGITEM_ImgFile)
                 Call WriteText(sText, sFilename, Nothing)
             End If
@@ -95,34 +95,34 @@ ProcError:
                 ' A leading ">" makes the rest a suffix: ">(L)" on "Tea" gives "Tea(L)", while
                 ' "Hot " gives "Hot Tea". An empty or cancelled input leaves names unchanged.
                 If LeftFS(oProc, 1) = ">" Then
-                    oMenuItem.ItemName = fgItem(i, 3) & Mid(oProc, 2)
+                    oMenuItem.ItemName = fgItem(i, FGITEM_ItemName) & Mid(oProc, 2)
                 Else
-                    oMenuItem.ItemName = oProc & fgItem(i, 3)
+                    oMenuItem.ItemName = oProc & fgItem(i, FGITEM_ItemName)
                 End If
 
                 If sSame = "Y" Then
                     ' Keeping the original number copies column 2 as is, so any clash with an
                     ' existing item in the target category is left to AddNew.
-                    oMenuItem.ItemNo = CLng(fgItem(i, 2))
+                    oMenuItem.ItemNo = CLng(fgItem(i, FGITEM_ItemNo))
                 Else
                     ' New numbers continue after the target category's highest ItemNo: with a
                     ' maximum of 20, three selected rows become 21, 22 and 23.
                     oMenuItem.ItemNo = iMax + iGrp
                 End If
 
-                oMenuItem.Price1 = CDec(fgItem(i, 4))
-                oMenuItem.Price2 = CDec(fgItem(i, 5))
-                oMenuItem.Price3 = CDec(fgItem(i, 6))
-                oMenuItem.KPtype = fgItem(i, 7)
-                oMenuItem.OpenCode = fgItem(i, 8)
+                oMenuItem.Price1 = CDec(fgItem(i, FGITEM_Price1))
+                oMenuItem.Price2 = CDec(fgItem(i, FGITEM_Price2))
+                oMenuItem.Price3 = CDec(fgItem(i, FGITEM_Price3))
+                oMenuItem.KPtype = fgItem(i, FGITEM_KPType)
+                oMenuItem.OpenCode = fgItem(i, FGITEM_OpenCode)
                 oMenuItem.TypeNo = CInt(sTypeNo)
-                oMenuItem.ItemType = fgItem(i, 9)
+                oMenuItem.ItemType = fgItem(i, FGITEM_ItemType)
                 If mvCustItemRemark = "" Then
                     oMenuItem.Remark = fgItem(i, FGITEM_Remark)
                 Else
-                    ' The four remark columns are joined with "/" in the order Remark, column 16,
-                    ' R2, R3, e.g. "A/B/C/D".
-                    oNo = fgItem(i, FGITEM_Remark) & "/" & fgItem(i, 16) &
+                    ' The four remark columns are joined with "/" in the order Remark, R1, R2,
+                    ' R3, e.g. "A/B/C/D".
+                    oNo = fgItem(i, FGITEM_Remark) & "/" & fgItem(i, FGITEM_R1) &
                          "/" & fgItem(i, FGITEM_R2) & "/" & fgItem(i, FGITEM_R3)
                     oMenuItem.Remark = oNo
                 End If
@@ -138,7 +138,7 @@ ProcError:
                 End If
             End If
         Next
-        oGrp = ValFS(fgMenu.Item(fgMenu.Row, 1))
+        oGrp = ValFS(fgMenu.Item(fgMenu.Row, FGMENU_TypeNo))
 
         ' Only reload when the target category is the one open in fgMenu. Otherwise the copies
         ' show up when that category is next opened.
@@ -174,29 +174,29 @@ ProcError:
         Dim sTypeNo, sMsg, sUploadTime, sPrice1, sPrice2, sPrice3, sRemark, sCtrlFlag, sImgFile As String
         Select Case TabPage.SelectedIndex
             Case 1  '品項資料
-                sTypeNo = fgMenu(fgMenu.Row, 1)
+                sTypeNo = fgMenu(fgMenu.Row, FGMENU_TypeNo)
                 vSQL = msSQLMenuItem
                 vSQL = vSQL & " Where TypeNo = " & ValFS(sTypeNo)
                 vSQL = vSQL & " order by iTemNo"
                 FGLoad(fgItem, vSQL)     'Flexgrid 載入
                 fgItem.AutoSize(0, fgItem.Cols - 1)
 
-                ' The Price2 and Price3 columns show only when the category row has text in its
-                ' column 4 or 5, and that text becomes the column header.
-                sUploadTime = fgMenu(fgMenu.Row, 4)
+                ' The Price2 and Price3 columns show only when the category row has a Price2 or
+                ' Price3 caption, and that caption becomes the column header.
+                sUploadTime = fgMenu(fgMenu.Row, FGMENU_Price2Cap)
                 If sUploadTime = "" Then
-                    fgItem.ColHidden(5) = True
+                    fgItem.ColHidden(FGITEM_Price2) = True
                 Else
-                    fgItem.ColHidden(5) = False
-                    fgItem(0, 5) = sUploadTime
+                    fgItem.ColHidden(FGITEM_Price2) = False
+                    fgItem(0, FGITEM_Price2) = sUploadTime
                 End If
 
-                sUploadTime = fgMenu(fgMenu.Row, 5)
+                sUploadTime = fgMenu(fgMenu.Row, FGMENU_Price3Cap)
                 If sUploadTime = "" Then
-                    fgItem.ColHidden(6) = True
+                    fgItem.ColHidden(FGITEM_Price3) = True
                 Else
-                    fgItem.ColHidden(6) = False
-                    fgItem(0, 6) = sUploadTime
+                    fgItem.ColHidden(FGITEM_Price3) = False
+                    fgItem(0, FGITEM_Price3) = sUploadTime
                 End If
 
                 If mvCustItemRemark <> "" Then
@@ -205,7 +205,7 @@ ProcError:
                     Next
                 End If
             Case 2
-                sTypeNo = fgMenu(fgMenu.Row, 1)
+                sTypeNo = fgMenu(fgMenu.Row, FGMENU_TypeNo)
                 vSQL = "select   RNo, TypeNo, ListNo, ItemNote, "
                 vSQL = vSQL & " Remark, FileDate, UpdDate  from MenuNote Where TypeNo = " & ValFS(sTypeNo)
                 vSQL = vSQL & " order by ListNo"
@@ -224,7 +224,7 @@ ProcError:
                     Return
                 End If
                 iRow = fgItem.Row
-                txtItemName.Text = fgItem(iRow, 3)
+                txtItemName.Text = fgItem(iRow, FGITEM_ItemName)
                 sRemark = fgItem(iRow, FGITEM_Remark)
                 sCtrlFlag = fgItem(iRow, FGITEM_CtrlFlag)
 
@@ -273,12 +273,12 @@ ProcError:
         sRNo = ""
         Dim sEditText As Object = fgAutoNote.EditText
         ' Column 0 holds RNo, the key used by both updates and the UpdDate re-read.
-        Dim oPK As Object = fgAutoNote(e.Row, 0)
+        Dim oPK As Object = fgAutoNote(e.Row, FGAutoNote_RNo)
         Dim oUpdDate As Object
         Select Case e.Col
             ' Edits in column 1 are accepted in the grid but not written to MENUNOTE.
-            Case 1
-            Case 2
+            Case FGAutoNote_TypeNo
+            Case FGAutoNote_ListNo
                 ' Cancelling keeps the editor open and skips the database write, so ListNo stays
                 ' numeric.
                 If IsNumeric(sEditText) = False Then
@@ -292,7 +292,7 @@ ProcError:
                 vSQL = vSQL & " WHERE RNo = " & ValFS(oPK)
                 goFC.Execute(vSQL, 0)
 
-            Case 3
+            Case FGAutoNote_ItemNote
                 vSQL = "UPDATE MENUNOTE Set ItemNote = " & QuotStr(sEditText, False)
                 vSQL = vSQL & " , UpdDate = " & goFC.GetDateString
                 vSQL = vSQL & " WHERE RNo = " & ValFS(oPK)
@@ -305,7 +305,7 @@ ProcError:
         vSQL = vSQL & " WHERE RNo = " & ValFS(oPK)
         loRS = goFC.Execute(vSQL, 0)
         oUpdDate = loRS("UpdDate")
-        fgAutoNote(e.Row, 6) = oUpdDate
+        fgAutoNote(e.Row, FGAutoNote_UpdDate) = oUpdDate
 
         Exit Sub
 ProcError:
@@ -527,7 +527,7 @@ ProcError:
             Exit Sub
         End If
 
-        sTypeNo = fgMenu(fgMenu.Row, 1)
+        sTypeNo = fgMenu(fgMenu.Row, FGMENU_TypeNo)
 
         ' An empty search reloads the current category. Otherwise it matches a substring across
         ' all categories, ordered by category and then by item number.

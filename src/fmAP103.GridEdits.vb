@@ -18,16 +18,16 @@ Partial Public Class fmAP103
         ' lc2Text is the committed value still in the cell. The edit is compared against it so
         ' that unchanged text saves nothing, logs nothing and leaves UpdDate alone.
         lc2Text = fgItem.Item(e.Row, e.Col)
-        lcKey = fgItem(e.Row, 0)
+        lcKey = fgItem(e.Row, FGITEM_RNo)
         lcMsg = lcCol & "," & lcRow & "," & lcText & "," & lcKey
         lblMsg.Text = lcMsg
         '
         If lc2Text = lcText Then Exit Sub
         '
         Select Case lcCol
-            Case 0
+            Case FGITEM_RNo
 
-            Case 1      '類別編號
+            Case FGITEM_TypeNo      '類別編號
                 ' Key columns accept integers only, and the edit is rejected before any write.
                 If CheckIntNum(lcText) = False Then   '鍵值檢查
                     MsgBox(_T("此欄位必須輸入數值", ""))
@@ -41,10 +41,10 @@ Partial Public Class fmAP103
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
                 '記錄異動內容
-                lcItemName = fgItem.Item(e.Row, 3)
+                lcItemName = fgItem.Item(e.Row, FGITEM_ItemName)
                 ' Column 1 still holds the old type, so OrderI lines are matched by the old type
                 ' and the item name.
-                Dim lcType As String = fgItem.Item(e.Row, 1)
+                Dim lcType As String = fgItem.Item(e.Row, FGITEM_TypeNo)
                 '修改全部點單的品項類別
                 Dim lnCnt As Integer = 0
                 ' Counted first so the prompt can show how many order lines would change. A count
@@ -73,7 +73,7 @@ Partial Public Class fmAP103
                 End If
                 lcMsg = "[修改類別編號]" & lcItemName & ":" & lcType & "->" & lcText
                 WriteAPLog(App.EXEName, _T("MENU設定", ""), lcMsg, Nothing)
-            Case 2      '品項編號
+            Case FGITEM_ItemNo      '品項編號
                 If CheckIntNum(lcText) = False Then   '鍵值檢查
                     MsgBox(_T("此欄位必須輸入數值", ""))
                     e.Cancel = True
@@ -85,7 +85,7 @@ Partial Public Class fmAP103
                               & "" & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-            Case 3      '品項名稱
+            Case FGITEM_ItemName      '品項名稱
                 ' Converted before the checks, so the line-break check, the special-character
                 ' check and the duplicate test all see the text that will be stored.
                 If msWin10ConvJP = "Y" Then lcText = moConvJP.ConvU2B(lcText) 'for Win10
@@ -106,10 +106,10 @@ Partial Public Class fmAP103
                 End If
                 '
                 Dim lcType As String
-                lcType = ValFS(fgItem.Item(e.Row, 1))
+                lcType = ValFS(fgItem.Item(e.Row, FGITEM_TypeNo))
                 ' Old name, used to find the notes, items and material rows that refer to this
                 ' item by name.
-                lcItemName = fgItem.Item(e.Row, 3)
+                lcItemName = fgItem.Item(e.Row, FGITEM_ItemName)
                 ' A name must be unique within its type. The row's own Rno is excluded so that it
                 ' does not match itself.
                 vSQL = "Select * From Menuitem "
@@ -142,7 +142,7 @@ Partial Public Class fmAP103
                     FitsDB.goFC.Execute(vSQL, 0)
                 End If
                 '
-                Select Case fgItem.Item(e.Row, 9)
+                Select Case fgItem.Item(e.Row, FGITEM_ItemType)
                     ' Items of these types are referred to by name in the Remark of MENUITEM rows
                     ' with TypeNo of 10000 or more.
                     Case "S1", "SN", "MM"
@@ -152,7 +152,7 @@ Partial Public Class fmAP103
                         FitsDB.goFC.Execute(vSQL, 0)
                 End Select
                 ' Column 3 still holds the old name, so the log reads old->new.
-                lcMsg = "[修改品名]" & fgItem.Item(e.Row, 3) & "->" & lcText
+                lcMsg = "[修改品名]" & fgItem.Item(e.Row, FGITEM_ItemName) & "->" & lcText
                 WriteAPLog(App.EXEName, _T("MENU設定", ""), lcMsg, Nothing)
                 ' Material usage is keyed by item name, so it has to follow the rename.
                 vSQL = "Update  MATUSAGE Set ItemName = " & QuotStr(lcText, False)
@@ -160,7 +160,7 @@ Partial Public Class fmAP103
                 FitsDB.goFC.Execute(vSQL, 0)
                 ' Restores normal error handling for the rest of the method.
                 On Error GoTo ErrHand
-            Case 4      '單價
+            Case FGITEM_Price1      '單價
                 ' IsNumeric accepts decimals, unlike the integer-only check on the number columns.
                 If Not IsNumeric(lcText) Then
                     MsgBox(_T("此欄位必須輸入數值", ""))
@@ -173,9 +173,9 @@ Partial Public Class fmAP103
                               & "" & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-                lcMsg = "[修改單價]" & fgItem.Item(e.Row, 3) & "->" & lcText
+                lcMsg = "[修改單價]" & fgItem.Item(e.Row, FGITEM_ItemName) & "->" & lcText
                 WriteAPLog(App.EXEName, _T("MENU設定", ""), lcMsg, Nothing)
-            Case 5
+            Case FGITEM_Price2
                 If Not IsNumeric(lcText) Then
                     MsgBox(_T("此欄位必須輸入數值", ""))
                     e.Cancel = True
@@ -187,7 +187,7 @@ Partial Public Class fmAP103
                               & "" & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-            Case 6
+            Case FGITEM_Price3
                 If Not IsNumeric(lcText) Then
                     MsgBox(_T("此欄位必須輸入數值", ""))
                     e.Cancel = True
@@ -199,7 +199,7 @@ Partial Public Class fmAP103
                               & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-            Case 7      '廚房印表機
+            Case FGITEM_KPType      '廚房印表機
                 ' Printer codes are stored in upper case. Setting EditText makes the grid commit
                 ' the same upper-case text.
                 lcText = UCase(lcText)
@@ -211,14 +211,14 @@ Partial Public Class fmAP103
                 FitsDB.goFC.Execute(lcSQL, 0)
                 fgItem.EditText = lcText
 
-            Case 8      '開放代碼
+            Case FGITEM_OpenCode      '開放代碼
                 lcSQL = "update MENUITEM set OpenCode = " & " " _
                       & "" & QuotStr(lcText, False)
                 lcSQL = lcSQL & " , updDate  =  " + " " _
                               & "" & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-            Case 9      '品項類別
+            Case FGITEM_ItemType      '品項類別
                 ' ItemType holds at most 2 characters. The editor is cleared so the rejected text
                 ' is not left in place.
                 If lcText.Length > 2 Then
@@ -234,11 +234,11 @@ Partial Public Class fmAP103
                               & "" & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-                lcItemName = fgItem.Item(e.Row, 3)
+                lcItemName = fgItem.Item(e.Row, FGITEM_ItemName)
                 ' lc2Text is the value before the edit.
                 lcMsg = "[修改品項類別]" & lcItemName & ":" & lc2Text & "->" & lcText
                 WriteAPLog(App.EXEName, _T("MENU設定", ""), lcMsg, Nothing)
-            Case 10, 16, 17, 18     '備註
+            Case FGITEM_Remark, FGITEM_R1, FGITEM_R2, FGITEM_R3     '備註
                 If CheckCRLF(lcText) = False Then
                     lcMsg = _T("輸入內有跳行碼. 請檢查", "")
                     frmMsg.ShowMsg(lcMsg, "", False)
@@ -260,21 +260,21 @@ Partial Public Class fmAP103
                     Dim lcNEW As String
                     lcNEW = ""
                     Select Case lcCol
-                        Case 10
-                            lcNEW = lcText & "/" & fgItem.Item(lcRow, 16) & "/" & fgItem.Item(lcRow, FGITEM_R2) & "/" & fgItem.Item(lcRow, FGITEM_R3)
-                        Case 16
+                        Case FGITEM_Remark
+                            lcNEW = lcText & "/" & fgItem.Item(lcRow, FGITEM_R1) & "/" & fgItem.Item(lcRow, FGITEM_R2) & "/" & fgItem.Item(lcRow, FGITEM_R3)
+                        Case FGITEM_R1
                             lcNEW = fgItem.Item(lcRow, FGITEM_Remark) & "/" & lcText & "/" & fgItem.Item(lcRow, FGITEM_R2) & "/" & fgItem.Item(lcRow, FGITEM_R3)
-                        Case 17
-                            lcNEW = fgItem.Item(lcRow, FGITEM_Remark) & "/" & fgItem.Item(lcRow, 16) & "/" & lcText & "/" & fgItem.Item(lcRow, FGITEM_R3)
-                        Case 18
-                            lcNEW = fgItem.Item(lcRow, FGITEM_Remark) & "/" & fgItem.Item(lcRow, 16) & "/" & fgItem.Item(lcRow, FGITEM_R2) & "/" & lcText
+                        Case FGITEM_R2
+                            lcNEW = fgItem.Item(lcRow, FGITEM_Remark) & "/" & fgItem.Item(lcRow, FGITEM_R1) & "/" & lcText & "/" & fgItem.Item(lcRow, FGITEM_R3)
+                        Case FGITEM_R3
+                            lcNEW = fgItem.Item(lcRow, FGITEM_Remark) & "/" & fgItem.Item(lcRow, FGITEM_R1) & "/" & fgItem.Item(lcRow, FGITEM_R2) & "/" & lcText
                     End Select
                     vSQL = "UPDATE MENUITEM Set Remark = " & QuotStr(lcNEW, False)
                     vSQL = vSQL & " , UpdDate = " & FitsDB.goFC.GetDateString
                     vSQL = vSQL & " WHERE RNo = " & lcKey
                     bmADODB.gCnt.Execute(vSQL)
                 End If
-            Case 11     '品項代碼
+            Case FGITEM_ItemCode     '品項代碼
                 If CheckCRLF(lcText) = False Then
                     lcMsg = _T("輸入內有跳行碼. 請檢查", "")
                     frmMsg.ShowMsg(lcMsg, "", False)
@@ -287,7 +287,7 @@ Partial Public Class fmAP103
                               & "" & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-            Case 12
+            Case FGITEM_CtrlFlag
                 lcSQL = "update MENUITEM set CtrlFlag = " & " " _
                       & "" & QuotStr(lcText, False)
                 lcSQL = lcSQL & " , updDate  =  " + " " _
@@ -295,14 +295,14 @@ Partial Public Class fmAP103
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
 
-            Case 13     '供應時間
+            Case FGITEM_AvailTime     '供應時間
                 lcSQL = "update MENUITEM set AvailTime = " & " " _
                       & "" & QuotStr(lcText, False)
                 lcSQL = lcSQL & " , updDate  =  " + " " _
                               & "" & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-            Case 14     '供應量
+            Case FGITEM_AvailQty     '供應量
                 If CheckIntNum(lcText) = False Then   '鍵值檢查
                     MsgBox(_T("此欄位必須輸入數值", ""))
                     e.Cancel = True
@@ -315,7 +315,7 @@ Partial Public Class fmAP103
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
 
-            Case 15     '圖檔
+            Case FGITEM_ImgFile     '圖檔
                 If CheckCRLF(lcText) = False Then
                     lcMsg = _T("輸入內有跳行碼. 請檢查", "")
                     frmMsg.ShowMsg(lcMsg, "", False)
@@ -329,7 +329,7 @@ Partial Public Class fmAP103
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
             ' Update-time columns are shown only and write nothing.
-            Case 19, 20     'UpDate
+            Case FGITEM_FileDate, FGITEM_UpdDate     'UpDate
         End Select
         ' Reloads UpdDate so the grid shows the time the database stored. This also runs for
         ' columns that wrote nothing.
@@ -352,7 +352,7 @@ ErrHand:
     Private Sub fgNote_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgNote.BeforeEdit
         On Error GoTo ErrHand
         Select Case e.Col
-            Case 0, 1, 5, 6
+            Case FGNOTE_RNo, FGNOTE_TypeNo, FGNOTE_FileDate, FGNOTE_UpdDate
                 e.Cancel = True
         End Select
 ExitSub:
@@ -376,15 +376,15 @@ ErrHand:
         lcCol = e.Col : lcRow = e.Row
         lcText = fgNote.EditText
         lc2Text = fgNote.Item(e.Row, e.Col)
-        lcKey = fgNote.Item(e.Row, 0)
+        lcKey = fgNote.Item(e.Row, FGNOTE_RNo)
         lcMsg = lcCol & "," & lcRow & "," & lcText & "," & lcKey
         lblMsg.Text = lcMsg
         Select Case lcCol
-            Case 0
+            Case FGNOTE_RNo
 
-            Case 1      '品項編號
+            Case FGNOTE_TypeNo      '品項編號
 
-            Case 2      '單位名稱
+            Case FGNOTE_ListNo      '單位名稱
                 ' ListNo accepts integers only.
                 If CheckIntNum(lcText) = False Then   '鍵值檢查
                     MsgBox(_T("此欄位必須輸入數值", ""))
@@ -396,7 +396,7 @@ ErrHand:
                               & "" & FitsDB.goFC.GetDateString
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
-            Case 3      '單位內容
+            Case FGNOTE_ItemNote      '單位內容
                 If msWin10ConvJP = "Y" Then lcText = moConvJP.ConvU2B(lcText) 'for Win10
                 If CheckCRLF(lcText) = False Then
                     lcMsg = _T("輸入內有跳行碼. 請檢查", "")
@@ -411,7 +411,7 @@ ErrHand:
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
 
-            Case 4      '備註
+            Case FGNOTE_Remark      '備註
                 If CheckCRLF(lcText) = False Then
                     lcMsg = _T("輸入內有跳行碼. 請檢查", "")
                     frmMsg.ShowMsg(lcMsg, "", False)
@@ -425,13 +425,13 @@ ErrHand:
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
 
-            Case 5, 6     'UpDate
+            Case FGNOTE_FileDate, FGNOTE_UpdDate     'UpDate
         End Select
         lcSQL = "select * from MENUNOTE"
         lcSQL = lcSQL & " Where Rno = " + " " + lcKey
         loItem = FitsDB.goFC.Execute(lcSQL, 0)
         ' Column 6 shows the note's stored update time.
-        fgNote.Item(lcRow, 6) = loItem.Item("UpdDate")
+        fgNote.Item(lcRow, FGNOTE_UpdDate) = loItem.Item("UpdDate")
 ExitSub:
         On Error Resume Next
         Exit Sub

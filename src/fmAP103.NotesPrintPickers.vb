@@ -30,7 +30,7 @@ Partial Public Class fmAP103
         Dim la As Double
         ' Val turns an empty or non-numeric cell into 0, so the select and insert then use TypeNo
         ' 0.
-        vTypeNo = Val(fgMenu(fgMenu.Row, 1) & "") & ""
+        vTypeNo = Val(fgMenu(fgMenu.Row, FGMENU_TypeNo) & "") & ""
         vMax = ""
 
         ' The next ListNo is the highest in this category plus one. Example: max 3 gives 4. With
@@ -97,7 +97,7 @@ L1:
             vMsgStr = vMsgStr & _T("確定要刪除選取資料嗎?", "")
             ' The prompt names only the current row's note in column 3, plus the count when
             ' several rows are selected.
-            vMsgStr = vMsgStr & vbCrLf & " => " & fgNote.Item(r, 3)
+            vMsgStr = vMsgStr & vbCrLf & " => " & fgNote.Item(r, FGNOTE_ItemNote)
             If fgNote.SelectedRows > 1 Then
                 vMsgStr = vMsgStr & _T("(共", "") & fgNote.SelectedRows & _T("筆)", "")
             End If
@@ -111,7 +111,7 @@ L1:
             ' Walking upward keeps the indexes of rows not yet visited valid.
             For i = fgNote.Rows - 1 To 1 Step -1
                 If fgNote.IsSelected(i) Then
-                    vRNo = fgNote.Item(i, 0)
+                    vRNo = fgNote.Item(i, FGNOTE_RNo)
                     ' A row with no RNo in column 0 is only removed from the grid. No delete is
                     ' sent for it.
                     If vRNo <> "" Then
@@ -160,7 +160,7 @@ L1:
                 Dim vMsgStr As String = _T("請先設定品項代碼!", "")
                 frmSure.ShowMsg(vMsgStr, "", True)
             Else
-                Dim vItemName As String = fgItem.Item(fgItem.Row, 3)
+                Dim vItemName As String = fgItem.Item(fgItem.Row, FGITEM_ItemName)
                 fmItemImg.ShowForm(vItemName, vItemCode)
             End If
         End If
@@ -235,11 +235,11 @@ L1:
             Dim vPrice3 As Object
             Dim vSetMenuNote As String
             For i = 1 To fgMenu.Rows - 1
-                Dim vTypeNo As Object = fgMenu.Item(i, 1)
-                Dim vListNo As Object = fgMenu.Item(i, 2)
-                Dim vTypeNote1 As Object = fgMenu.Item(i, 3)
-                Dim vTypeNote2 As Object = fgMenu.Item(i, 4)
-                Dim vTypeNote3 As Object = fgMenu.Item(i, 5)
+                Dim vTypeNo As Object = fgMenu.Item(i, FGMENU_TypeNo)
+                Dim vListNo As Object = fgMenu.Item(i, FGMENU_TypeName)
+                Dim vTypeNote1 As Object = fgMenu.Item(i, FGMENU_Price1Cap)
+                Dim vTypeNote2 As Object = fgMenu.Item(i, FGMENU_Price2Cap)
+                Dim vTypeNote3 As Object = fgMenu.Item(i, FGMENU_Price3Cap)
                 vPrtStr = "No.#" & vListNo
                 vPrtStr = vPrtStr & "#" & vTypeNote1
                 vPrtStr = vPrtStr & "#" & vTypeNote2
@@ -451,7 +451,7 @@ L1:
 
         If fgMenu.Row >= 1 Then
             Dim vRow As Integer = fgMenu.Row
-            vRNo = fgMenu.Item(vRow, 0)
+            vRNo = fgMenu.Item(vRow, FGMENU_Rno)
             Dim dr As DialogResult
             dr = ColorDialog1.ShowDialog
             ' Only Cancel skips the change. Any other dialog result saves the colour.
@@ -460,7 +460,7 @@ L1:
                 ' The category colour lives in column 7 of fgMenu and in MenuType.Remark. The grid
                 ' cell is written before the update runs, so a failed update leaves the grid
                 ' showing the new colour.
-                fgMenu.Item(vRow, 7) = vColor
+                fgMenu.Item(vRow, FGMENU_Remark) = vColor
                 bmADODB.vSQL = "Update MenuType Set Remark = " & QuotStr(vColor, False)
                 bmADODB.vSQL = bmADODB.vSQL & " Where RNo = " & Val(vRNo & "")
                 FitsDB.goFC.Execute(bmADODB.vSQL)
@@ -530,7 +530,7 @@ L1:
             End With
 
             vItemType = vNewItemType
-            vRNo = Val(fgItem.Item(fgItem.Row, 0))
+            vRNo = Val(fgItem.Item(fgItem.Row, FGITEM_RNo))
 
             bmADODB.vSQL = "UPDATE MENUITEM Set ItemType = " & QuotStr(vItemType, False)
             bmADODB.vSQL = bmADODB.vSQL & " , UpdDate = " & FitsDB.goFC.GetDateString
@@ -543,7 +543,7 @@ L1:
             FitsDB.goFC.Execute(bmADODB.vSQL, vCtr)
 
             If vCtr > 0 Then
-                fgItem.Item(fgItem.Row, 9) = vItemType
+                fgItem.Item(fgItem.Row, FGITEM_ItemType) = vItemType
                 Dim dr As FitsRS
                 Dim vNewUpdDate As Object
                 ' UpdDate is set inside the SQL, so the stored value is read back to make the grid
@@ -557,7 +557,7 @@ L1:
 
             ' The log line is written even when no row matched. It pairs column 3 of the row with
             ' the new type after ":=>".
-            vItemNo = fgItem.Item(fgItem.Row, 3)
+            vItemNo = fgItem.Item(fgItem.Row, FGITEM_ItemName)
             vProgID = ":=>" & vItemType
             vProgID = "[修改品項類別]" & vItemNo & vProgID
             bmADODB.WriteAPLog(App.EXEName, _T("MENU設定", ""), vProgID)
@@ -565,7 +565,7 @@ L1:
         End If
 L0:
         On Error Resume Next
-        fgItem.Col = 9
+        fgItem.Col = FGITEM_ItemType
         fgItem.Focus()
         Exit Sub
 
@@ -603,7 +603,7 @@ L1:
 
         If fgItem.Row >= 1 Then
             Dim vRow As Integer = fgItem.Row
-            vRNo = fgItem.Item(vRow, 0)
+            vRNo = fgItem.Item(vRow, FGITEM_RNo)
             Dim dr As DialogResult
             dr = ColorDialog1.ShowDialog
             If dr <> Windows.Forms.DialogResult.Cancel Then
@@ -666,7 +666,7 @@ L1:
             End With
 
             vItemKP = vNewItemKP
-            vRNo = Val(fgItem.Item(fgItem.Row, 0))
+            vRNo = Val(fgItem.Item(fgItem.Row, FGITEM_RNo))
 
             bmADODB.vSQL = "UPDATE MENUITEM Set KPtype = " & QuotStr(vItemKP, False)
             bmADODB.vSQL = bmADODB.vSQL & " , UpdDate = " & FitsDB.goFC.GetDateString
@@ -678,7 +678,7 @@ L1:
 
             If vCtr > 0 Then
                 ' Column 7 of fgItem holds the kitchen printer type.
-                fgItem.Item(fgItem.Row, 7) = vItemKP
+                fgItem.Item(fgItem.Row, FGITEM_KPType) = vItemKP
                 Dim dr As FitsRS
                 Dim vNewUpdDate As Object
                 bmADODB.vSQL = "Select UpdDate From MENUITEM "
@@ -691,7 +691,7 @@ L1:
 
 L0:
         On Error Resume Next
-        fgItem.Col = 7
+        fgItem.Col = FGITEM_KPType
         fgItem.Focus()
         Exit Sub
 

@@ -7,8 +7,8 @@ Partial Public Class fmAP103
     '2006/8/24
     Private Const FGITEM_Remark As Integer = 10
     ''' <summary>
-    ''' These indexes, and the literal 16 used for R1, are positions in msSQLMenuItem. Adding or
-    ''' reordering a selected column shifts them.
+    ''' These indexes, like FGITEM_R1, are positions in msSQLMenuItem. Adding or reordering a
+    ''' selected column shifts them.
     ''' </summary>
     Private Const FGITEM_R2 As Integer = 17
     Private Const FGITEM_R3 As Integer = 18
@@ -57,9 +57,9 @@ Partial Public Class fmAP103
         fgMenu.ExplorerBar = ExplorerBarSettings.flexExSort
         fgMenu.SelectionMode = SelModeSettings.flexSelectionListBox
         fgMenu.Editable = EditableSettings.flexEDKbdMouse
-        fgMenu.ColHidden(0) = True
-        fgMenu.ColDataType(1) = GetType(Integer)
-        fgMenu.ColAlignment(1) = AlignmentSettings.flexAlignCenterCenter
+        fgMenu.ColHidden(FGMENU_Rno) = True
+        fgMenu.ColDataType(FGMENU_TypeNo) = GetType(Integer)
+        fgMenu.ColAlignment(FGMENU_TypeNo) = AlignmentSettings.flexAlignCenterCenter
 
         Call FGLoad(fgMenu, msSQLMenuType)
         fgMenu.AutoSize(0, fgMenu.Cols - 1)
@@ -82,8 +82,8 @@ Partial Public Class fmAP103
         msSQLMenuItem = msSQLMenuItem & " ,KPType, OpenCode, ItemType, ReMark, ItemCode, CtrlFlag, AvailTime "
         msSQLMenuItem = msSQLMenuItem & " , AvailQty , ImgFile, '' as R1, '' as R2, '' as R3,  FileDate, UpdDate From MENUITEM "
 
-        fgItem.ColHidden(0) = True            'RNO
-        fgItem.ColHidden(16) = True            'R1
+        fgItem.ColHidden(FGITEM_RNo) = True            'RNO
+        fgItem.ColHidden(FGITEM_R1) = True            'R1
         '2006/8/24
         fgItem.ColHidden(FGITEM_R2) = True          'R2
         fgItem.ColHidden(FGITEM_R3) = True          'R3
@@ -102,11 +102,11 @@ Partial Public Class fmAP103
                 fgItem.ColHidden(FGITEM_R2) = False
             End If
 
-            ' Column 16 (R1) takes the first segment. Split of a non-empty setting always gives at
+            ' R1 takes the first segment. Split of a non-empty setting always gives at
             ' least one part, so ss(0) exists here. Example: "Size/Ice/Sugar" gives the headers
             ' R1=Size, R2=Ice, R3=Sugar. Parts after the third are ignored.
-            fgItem(0, 16) = ss(0)         '2016/4/27
-            fgItem.ColHidden(16) = False
+            fgItem(0, FGITEM_R1) = ss(0)         '2016/4/27
+            fgItem.ColHidden(FGITEM_R1) = False
         End If
         '----------------
 
@@ -117,7 +117,7 @@ Partial Public Class fmAP103
         Call FGSetHeader(fgNote, _T("序號|類別|排序號|口味|備註(加價)|建檔日期|修改日期", ""))
         fgNote.ExplorerBar = ExplorerBarSettings.flexExNone
         fgNote.Editable = EditableSettings.flexEDKbdMouse
-        fgNote.ColHidden(0) = True      'RNO
+        fgNote.ColHidden(FGNOTE_RNo) = True      'RNO
 
         '-----------------------------------
 
@@ -167,13 +167,13 @@ Partial Public Class fmAP103
             .SelectionMode = SelModeSettings.flexSelectionListBox
             .Editable = EditableSettings.flexEDKbdMouse
             .FixedCols = 2
-            .ColWidth(1) = 55
-            .ColWidth(2) = 70
-            .ColWidth(3) = 200
-            .ColHidden(0) = True
-            .ColHidden(4) = True
-            .ColHidden(5) = True
-            .ColHidden(6) = True
+            .ColWidth(FGAutoNote_TypeNo) = 55
+            .ColWidth(FGAutoNote_ListNo) = 70
+            .ColWidth(FGAutoNote_ItemNote) = 200
+            .ColHidden(FGAutoNote_RNo) = True
+            .ColHidden(FGAutoNote_Remark) = True
+            .ColHidden(FGAutoNote_FileDate) = True
+            .ColHidden(FGAutoNote_UpdDate) = True
         End With
         '-----------------------------------
 
@@ -412,7 +412,7 @@ ErrorHandler:
         Else
             fgItem(CInt(lvRow), FGITEM_Remark) = vArray(0)
             If UBound(vArray) > 0 Then
-                fgItem(CInt(lvRow), 16) = vArray(1)
+                fgItem(CInt(lvRow), FGITEM_R1) = vArray(1)
             End If
             If UBound(vArray) > 1 Then
                 fgItem(CInt(lvRow), FGITEM_R2) = vArray(2)
@@ -483,8 +483,8 @@ ErrorHandler:
     Private Sub fgMenu_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgMenu.BeforeEdit
         On Error GoTo ErrorHandler
         Select Case e.Col
-            ' Columns 0, 8 and 9 are rno, filedate and upddate, so they stay read-only.
-            Case 0, 8, 9
+            ' The key and the two date columns stay read-only.
+            Case FGMENU_Rno, FGMENU_filedate, FGMENU_upddate
                 e.Cancel = True
         End Select
 EndRtn:

@@ -26,9 +26,9 @@ Partial Public Class fmAP103
         For i = 1 To fgNote.Rows - 1
             If fgNote.IsSelected(i) = False Then Continue For
             ' ListNo, note text and Remark are copied unchanged into the chosen type.
-            vMENUNOTE.ListNo = fgNote(i, 2)
-            vMENUNOTE.ItemNote = fgNote(i, 3)
-            vMENUNOTE.Remark = fgNote(i, 4)
+            vMENUNOTE.ListNo = fgNote(i, FGNOTE_ListNo)
+            vMENUNOTE.ItemNote = fgNote(i, FGNOTE_ItemNote)
+            vMENUNOTE.Remark = fgNote(i, FGNOTE_Remark)
             ' The first failed insert stops the copy, and notes added before it stay.
             If vMENUNOTE.AddNew(goFC) = False Then Exit For
             vMsgStr = _T("新增口味(" & vMENUNOTE.ItemNote & ")到類別:", "") & vMENUNOTE.TypeNo
@@ -58,10 +58,10 @@ ErrHand:
         ' With no data row current, the click does nothing.
         If fgItem.Row >= 1 Then
             vrow = fgItem.Row
-            vItemNo = fgItem(vrow, 3)
-            vItemname = fgItem(vrow, 1)
+            vItemNo = fgItem(vrow, FGITEM_ItemName)
+            vItemname = fgItem(vrow, FGITEM_TypeNo)
             Dim vTypeNo As String
-            vTypeNo = fgItem(vrow, 9)
+            vTypeNo = fgItem(vrow, FGITEM_ItemType)
             '************************************************************
             If gvProdAPP <> "Y" Then
 
@@ -280,7 +280,7 @@ ExitHand:
         '************************************************************
         On Error Resume Next
         fgAutoNote.TopRow = fgAutoNote.Row
-        fgAutoNote.Col = 2
+        fgAutoNote.Col = FGAutoNote_ListNo
         fgAutoNote.Focus()
         Exit Sub
 ErrHand:
@@ -306,7 +306,7 @@ ErrHand:
         For i = 1 To fgAutoNote.Rows - 1
             If fgAutoNote.IsSelected(i) = False Then Continue For
             ' Column 0 holds the MENUNOTE RNo.
-            vRNo = fgAutoNote(i, 0)
+            vRNo = fgAutoNote(i, FGAutoNote_RNo)
             vSQL = "DELETE FROM MENUNOTE "
             vSQL = vSQL & " WHERE RNo = " & vRNo
             goFC.Execute(vSQL, 0)
@@ -359,7 +359,7 @@ ErrHand:
 
         For i = 1 To fgAutoNote.Rows - 1
             If fgAutoNote.IsSelected(i) = True Then
-                vtxt = fgAutoNote(i, 3)
+                vtxt = fgAutoNote(i, FGAutoNote_ItemNote)
                 ' Each note is one line, and paste reads it back line by line, so a note that
                 ' contains a line break comes back as several notes.
                 Call WriteText(vtxt, vCopyFile, Nothing)
@@ -436,7 +436,7 @@ ExitHand:
         vReader.Close()
         Me.Enabled = True
         fgAutoNote.TopRow = fgAutoNote.Row
-        fgAutoNote.Col = 2
+        fgAutoNote.Col = FGAutoNote_ListNo
         fgAutoNote.Focus()
         Exit Sub
 ErrHand:
@@ -467,19 +467,19 @@ ErrHand:
             If fgItem.IsSelected(i) = False Then Continue For
             vSelCount = vSelCount + 1
             If vSelCount = 1 Then
-                vPreMaxNo = ValFS(fgItem.Item(i, 2))
+                vPreMaxNo = ValFS(fgItem.Item(i, FGITEM_ItemNo))
                 ' A missing or zero base in column 2 starts numbering at 1.
                 If vPreMaxNo < 1 Then vPreMaxNo = 1
             Else
                 ' Column 0 holds the MENUITEM RNo used as the update key.
-                CurRow = fgItem.Item(i, 0)
+                CurRow = fgItem.Item(i, FGITEM_RNo)
                 vMaxNo = ValFS(vPreMaxNo + vSelCount - 1)
                 vSQL = "UPDATE MENUITEM Set ItemNo = " & vMaxNo
                 vSQL = vSQL & " , UpdDate = " & gGetDate
                 vSQL = vSQL & " WHERE RNo = " & CurRow
                 goFC.Execute(vSQL, vRecAffected)
                 Call DoEvents()
-                fgItem(i, 2) = vMaxNo
+                fgItem(i, FGITEM_ItemNo) = vMaxNo
             End If
         Next i
 

@@ -18,8 +18,8 @@ Partial Public Class fmAP103
         Dim PID, NewCtrlFlag As String
         Dim CtrlFlag = ""
 
-        PID = fgItem(R, 1)
-        NewCtrlFlag = fgItem(R, 3)
+        PID = fgItem(R, FGITEM_TypeNo)
+        NewCtrlFlag = fgItem(R, FGITEM_ItemName)
 
         If frmSetS2_LV.ShowPick(PID, NewCtrlFlag, CtrlFlag) = True Then
             ' The grid is updated only when the dialog is confirmed.

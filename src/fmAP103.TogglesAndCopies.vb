@@ -13,8 +13,8 @@ Partial Public Class fmAP103
         On Error GoTo ErrHand
         '品項隱藏，將排序 No + 900  
         If fgItem.Row >= 1 Then
-            vRNo = Val(fgItem(fgItem.Row, 0))
-            vItemNo = Val(fgItem(fgItem.Row, 2))
+            vRNo = Val(fgItem(fgItem.Row, FGITEM_RNo))
+            vItemNo = Val(fgItem(fgItem.Row, FGITEM_ItemNo))
             If vItemNo < 900 Then
                 vNewItemNo = vItemNo + 900
             Else
@@ -25,7 +25,7 @@ Partial Public Class fmAP103
             vSQL &= " WHERE RNo = " & vRNo
             goFC.Execute(vSQL, vRecAffected)                                                                      '0171-20120726
             If vRecAffected > 0 Then
-                fgItem.Item(fgItem.Row, 2) = vNewItemNo
+                fgItem.Item(fgItem.Row, FGITEM_ItemNo) = vNewItemNo
                 vSQL = "Select UpdDate From MENUITEM "
                 vSQL &= " WHERE RNo = " & vRNo
                 With goFC.Execute(vSQL)                                                                           '0171-20120726
@@ -36,7 +36,7 @@ Partial Public Class fmAP103
 
 ExitHere:
         On Error Resume Next
-        fgItem.Col = 2
+        fgItem.Col = FGITEM_ItemNo
         fgItem.Focus()
         Exit Sub
 ErrHand:
@@ -57,26 +57,26 @@ ErrHand:
         On Error GoTo ErrHand
         If fgItem.Row >= 1 Then
 
-            vKPType = fgItem(fgItem.Row, 7)
+            vKPType = fgItem(fgItem.Row, FGITEM_KPType)
             If LeftFS(vKPType, 1) = "-" Then
                 vKPType = Mid(vKPType, 2)
             Else
                 vKPType = "-" & vKPType
             End If
-            vRNo = Val(fgItem(fgItem.Row, 0))
+            vRNo = Val(fgItem(fgItem.Row, FGITEM_RNo))
             vSQL = "UPDATE MENUITEM Set KPtype = " & QuotStr(vKPType)
             vSQL &= " , UpdDate = " & goFC.GetDateString
             vSQL &= " WHERE RNo = " & vRNo
             goFC.Execute(vSQL, vRecAffected)                                                                              '0171-20120726
             If vRecAffected > 0 Then
-                fgItem.Item(fgItem.Row, 7) = vKPType
+                fgItem.Item(fgItem.Row, FGITEM_KPType) = vKPType
                 vSQL = "Select UpdDate From MENUITEM "
                 vSQL &= " WHERE RNo = " & vRNo
                 With goFC.Execute(vSQL)                                                                                   '0171-20120726
                     fgItem.Item(fgItem.Row, FGITEM_UpdDate) = .Item("UpdDate")
                 End With
             End If
-            vItemName = fgItem(fgItem.Row, 3)
+            vItemName = fgItem(fgItem.Row, FGITEM_ItemName)
 
             '20130821 若有Export檔案, 要通知POS
             vFile = "C:\GoBK\GoMenu.exe"
@@ -116,7 +116,7 @@ ErrHand:
 
 ExitHere:
         On Error Resume Next
-        fgItem.Col = 7
+        fgItem.Col = FGITEM_KPType
         fgItem.Focus()
         Exit Sub
 ErrHand:
@@ -134,19 +134,19 @@ ErrHand:
 
         On Error GoTo ErrHand
         If fgItem.Row >= 1 Then
-            vOpenCode = fgItem(fgItem.Row, 8)
+            vOpenCode = fgItem(fgItem.Row, FGITEM_OpenCode)
             If vOpenCode = "Y" Then
                 vOpenCode = "N"
             Else
                 vOpenCode = "Y"
             End If
-            vRNo = Val(fgItem(fgItem.Row, 0))
+            vRNo = Val(fgItem(fgItem.Row, FGITEM_RNo))
             vSQL = "UPDATE MENUITEM Set OpenCode = " & QuotStr(vOpenCode)
             vSQL &= " , UpdDate = " & goFC.GetDateString
             vSQL &= " WHERE RNo = " & vRNo
             goFC.Execute(vSQL, vRecAffected)                                                                      '0171-20120726
             If vRecAffected > 0 Then
-                fgItem.Item(fgItem.Row, 8) = vOpenCode
+                fgItem.Item(fgItem.Row, FGITEM_OpenCode) = vOpenCode
                 vSQL = "Select UpdDate From MENUITEM "
                 vSQL &= " WHERE RNo = " & vRNo
                 With goFC.Execute(vSQL)                                                                           '0171-20120726
@@ -157,7 +157,7 @@ ErrHand:
 
 ExitHere:
         On Error Resume Next
-        fgItem.Col = 8
+        fgItem.Col = FGITEM_OpenCode
         fgItem.Focus()
         Exit Sub
 ErrHand:
@@ -178,7 +178,7 @@ ErrHand:
             frmMsg.ShowMsg(vMsg, "")
             GoTo ExitHere
         End If
-        If fgItem.Col < 4 Or fgItem.Col >= FGITEM_FileDate Then
+        If fgItem.Col < FGITEM_Price1 Or fgItem.Col >= FGITEM_FileDate Then
             vMsg = _T("此欄位不可複製", "")
             frmMsg.ShowMsg(vMsg, "")
             GoTo ExitHere
@@ -186,46 +186,46 @@ ErrHand:
         vValue = fgItem(fgItem.Row, fgItem.Col)
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         For vRow = fgItem.Row + 1 To fgItem.Rows - 1
-            vRNo = ValFS(fgItem(vRow, 0))
+            vRNo = ValFS(fgItem(vRow, FGITEM_RNo))
             vSQL = "UPDATE MENUITEM Set "
             Select Case fgItem.Col
-                Case 4                '售價1
+                Case FGITEM_Price1                '售價1
                     vSQL &= " Price1 = " & ValFS(vValue)
-                Case 5                '售價2    
+                Case FGITEM_Price2                '售價2    
                     vSQL &= " Price2 = " & ValFS(vValue)
-                Case 6                '售價3    
+                Case FGITEM_Price3                '售價3    
                     vSQL &= " Price3 = " & ValFS(vValue)
-                Case 7                '新送廚別
+                Case FGITEM_KPType                '新送廚別
                     vSQL &= " KPType = " & QuotStr(vValue)
-                Case 8                '打開代碼
+                Case FGITEM_OpenCode                '打開代碼
                     vSQL &= " OpenCode = " & QuotStr(vValue)
-                Case 9                '品項種類 20210923
+                Case FGITEM_ItemType                '品項種類 20210923
                     vSQL &= " ItemType = " & QuotStr(vValue)
-                Case 10                '備註
+                Case FGITEM_Remark                '備註
                     If mvCustItemRemark = "" Then
                         vSQL &= " Remark = " & QuotStr(vValue)
                     Else
-                        vRemark = vValue & "/" & fgItem(vRow, 16) & "/" & fgItem(vRow, FGITEM_R2) & "/" & fgItem(vRow, FGITEM_R3)
+                        vRemark = vValue & "/" & fgItem(vRow, FGITEM_R1) & "/" & fgItem(vRow, FGITEM_R2) & "/" & fgItem(vRow, FGITEM_R3)
                         vSQL &= " Remark = " & QuotStr(vRemark)
                     End If
-                Case 16               '客製項目1
+                Case FGITEM_R1               '客製項目1
                     vRemark = fgItem(vRow, FGITEM_Remark) & "/" & vValue & "/" & fgItem(vRow, FGITEM_R2) & "/" & fgItem(vRow, FGITEM_R3)
                     vSQL &= " Remark = " & QuotStr(vRemark)
-                Case 17
-                    vRemark = fgItem(vRow, FGITEM_Remark) & "/" & fgItem(vRow, 16) & "/" & vValue & "/" & fgItem(vRow, FGITEM_R3)
+                Case FGITEM_R2
+                    vRemark = fgItem(vRow, FGITEM_Remark) & "/" & fgItem(vRow, FGITEM_R1) & "/" & vValue & "/" & fgItem(vRow, FGITEM_R3)
                     vSQL &= " Remark = " & QuotStr(vRemark)
-                Case 18
-                    vRemark = fgItem(vRow, FGITEM_Remark) & "/" & fgItem(vRow, 16) & "/" & fgItem(vRow, FGITEM_R2) & "/" & vValue
+                Case FGITEM_R3
+                    vRemark = fgItem(vRow, FGITEM_Remark) & "/" & fgItem(vRow, FGITEM_R1) & "/" & fgItem(vRow, FGITEM_R2) & "/" & vValue
                     vSQL &= " Remark = " & QuotStr(vRemark)
-                Case 11               'ItemCode
+                Case FGITEM_ItemCode               'ItemCode
                     vSQL &= " ItemCode = " & QuotStr(vValue)
-                Case 12               'CtrlFlag
+                Case FGITEM_CtrlFlag               'CtrlFlag
                     vSQL &= " CtrlFlag = " & QuotStr(vValue)
-                Case 13                'AvailTime
+                Case FGITEM_AvailTime                'AvailTime
                     vSQL &= " AvailTime = " & QuotStr(vValue)
-                Case 14                'AvailQty
+                Case FGITEM_AvailQty                'AvailQty
                     vSQL &= " AvailQty = " & ValFS(vValue)
-                Case 15               '圖示檔
+                Case FGITEM_ImgFile               '圖示檔
                     vSQL &= " ImgFile = " & QuotStr(vValue)
 
             End Select
@@ -263,12 +263,12 @@ ErrHand:
 
         If fgNote.Row >= 1 Then
             mvMenuNote = New MENUNOTE
-            vValue = fgNote(fgNote.Row, 1)
-            mvMenuNote.ListNo = fgNote(fgNote.Row, 2)
-            mvMenuNote.ItemNote = fgNote(fgNote.Row, 3)
-            mvMenuNote.Remark = fgNote(fgNote.Row, 4)
+            vValue = fgNote(fgNote.Row, FGNOTE_TypeNo)
+            mvMenuNote.ListNo = fgNote(fgNote.Row, FGNOTE_ListNo)
+            mvMenuNote.ItemNote = fgNote(fgNote.Row, FGNOTE_ItemNote)
+            mvMenuNote.Remark = fgNote(fgNote.Row, FGNOTE_Remark)
             For vRow = 1 To fgMenu.Rows - 1
-                mvMenuNote.TypeNo = fgMenu(vRow, 1)
+                mvMenuNote.TypeNo = fgMenu(vRow, FGMENU_TypeNo)
                 If mvMenuNote.TypeNo = vValue Then Continue For
                 vSQL = "Select Count(*) AS CountDup From MENUNOTE"
                 vSQL &= " WHERE TypeNo = " & mvMenuNote.TypeNo
@@ -316,9 +316,9 @@ ErrHand:
         mvMenuNote = New MENUNOTE
         mvMenuNote.TypeNo = vTypeNo
         For vRow = 1 To fgNote.Rows - 1
-            mvMenuNote.ListNo = fgNote(vRow, 2)
-            mvMenuNote.ItemNote = fgNote(vRow, 3)
-            mvMenuNote.Remark = fgNote(vRow, 4)
+            mvMenuNote.ListNo = fgNote(vRow, FGNOTE_ListNo)
+            mvMenuNote.ItemNote = fgNote(vRow, FGNOTE_ItemNote)
+            mvMenuNote.Remark = fgNote(vRow, FGNOTE_Remark)
             If mvMenuNote.AddNew(goFC) = False Then
                 Exit For
             Else

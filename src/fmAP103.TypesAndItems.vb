@@ -24,7 +24,7 @@ Partial Public Class fmAP103
         ' one.
         lsOldValue = fgMenu(e.Row, e.Col)
 
-        lsRno = fgMenu(e.Row, 0)
+        lsRno = fgMenu(e.Row, FGMENU_Rno)
         lsKey = CStr(lsCol) & "," & CStr(lsRow) & "," & lsValue & "," & lsRno
         lblMsg.Text = lsKey
 
@@ -37,9 +37,9 @@ Partial Public Class fmAP103
         Dim lsAPLogMsg As String
 
         Select Case e.Col
-            Case 0 '序號
+            Case FGMENU_Rno '序號
 
-            Case 1 '類別號
+            Case FGMENU_TypeNo '類別號
                 If CheckIntNum(lsValue) = False Then
                     MsgBox(_T("此欄位必須輸入數值"))
                     e.Cancel = True
@@ -67,7 +67,7 @@ Partial Public Class fmAP103
                 lsAPLogMsg = "[修改類別編號]" & lsOldValue & "->" & lsValue
                 WriteAPLog(App.EXEName, _T("MENU設定"), lsAPLogMsg)
 
-            Case 2 '名稱
+            Case FGMENU_TypeName '名稱
                 ' The converted text is both checked and stored, so the log shows the converted
                 ' name.
                 If msWin10ConvJP = "Y" Then lsValue = moConvJP.ConvU2B(lsValue) '20150427 for Win10
@@ -86,7 +86,7 @@ Partial Public Class fmAP103
                 lsAPLogMsg = "[修改類別名稱]" & lsOldValue & "->" & lsValue
                 WriteAPLog(App.EXEName, _T("MENU設定"), lsAPLogMsg)
 
-            Case 3 'Pric1
+            Case FGMENU_Price1Cap 'Pric1
 
                 If CheckCRLF(lsValue) = False Then
                     lsAPLogMsg = _T("輸入內有跳行碼. 請檢查")
@@ -100,7 +100,7 @@ Partial Public Class fmAP103
                 lsSQL = lsSQL & " Where Rno =  " & lsRno
                 goFC.Execute(lsSQL)
 
-            Case 4 'Pric2
+            Case FGMENU_Price2Cap 'Pric2
 
                 If CheckCRLF(lsValue) = False Then
                     lsAPLogMsg = _T("輸入內有跳行碼. 請檢查")
@@ -114,7 +114,7 @@ Partial Public Class fmAP103
                 lsSQL = lsSQL & " Where Rno =  " & lsRno
                 goFC.Execute(lsSQL)
 
-            Case 5
+            Case FGMENU_Price3Cap
 
                 If CheckCRLF(lsValue) = False Then
                     lsAPLogMsg = _T("輸入內有跳行碼. 請檢查")
@@ -128,7 +128,7 @@ Partial Public Class fmAP103
                 lsSQL = lsSQL & " Where Rno =  " & lsRno
                 goFC.Execute(lsSQL)
 
-            Case 7 '說明
+            Case FGMENU_Remark '說明
 
                 If CheckCRLF(lsValue) = False Then
                     lsAPLogMsg = _T("輸入內有跳行碼. 請檢查")
@@ -142,7 +142,7 @@ Partial Public Class fmAP103
                 lsSQL = lsSQL & " Where Rno =  " & lsRno
                 goFC.Execute(lsSQL)
 
-            Case 6 '折扣
+            Case FGMENU_discount '折扣
 
                 If CheckIntNum(lsValue) = False Then
                     MsgBox(_T("此欄位必須輸入數值"))
@@ -162,7 +162,7 @@ Partial Public Class fmAP103
         lsSQL = lsSQL & " Where Rno =  " & lsRno
         loRR = goFC.Execute(lsSQL)
 
-        fgMenu(lsRow, 9) = loRR("UpdDate")
+        fgMenu(lsRow, FGMENU_upddate) = loRR("UpdDate")
 
 ExitProc:
         On Error Resume Next
@@ -187,9 +187,9 @@ ErrorHandler:
         Dim lsItemType As Object
         Dim lsAPLogMsg As String
         lsRow = fgMenu.Row
-        lsRno = fgMenu(fgMenu.Row, 0)
-        lsTypeNo = fgMenu(fgMenu.Row, 1)
-        lsTypeName = fgMenu(fgMenu.Row, 2)
+        lsRno = fgMenu(fgMenu.Row, FGMENU_Rno)
+        lsTypeNo = fgMenu(fgMenu.Row, FGMENU_TypeNo)
+        lsTypeName = fgMenu(fgMenu.Row, FGMENU_TypeName)
         lsConsMsg = ""
         lsConsMsg = lsConsMsg & _T("類別") & ":" & lsTypeNo
         lsConsMsg = lsConsMsg & "/" & lsTypeName & vbCrLf
@@ -275,7 +275,7 @@ ErrorHandler:
         Dim lsType As String
         Dim lsRno As String
         Dim loRR As FitsRS
-        lsType = SqlNumber(fgMenu(fgMenu.Row, 1))
+        lsType = SqlNumber(fgMenu(fgMenu.Row, FGMENU_TypeNo))
         lsRno = ""
         'Get 該類別最大項序號
         vSQL = "select max(ItemNo) as maxNO FROM MENUITEM where TypeNo = " & lsType
@@ -342,7 +342,7 @@ ErrorHandler:
         lsConsMsg = lsConsMsg & _T("確定要刪除選取資料嗎?")
         ' Only the current row's name is shown, even when several rows are selected; the count is
         ' appended below.
-        lsConsMsg = lsConsMsg & vbCrLf & "=>" & fgItem(lsRow, 3) '20160414 確認刪除內容
+        lsConsMsg = lsConsMsg & vbCrLf & "=>" & fgItem(lsRow, FGITEM_ItemName) '20160414 確認刪除內容
         If fgItem.SelectedRows > 1 Then
             lsConsMsg = lsConsMsg & _T("(共") & fgItem.SelectedRows & _T("筆)")
         End If
@@ -358,7 +358,7 @@ ErrorHandler:
         ' Walks bottom-up so RemoveItem does not shift the indexes of rows not yet visited.
         For lnI = fgItem.Rows - 1 To 1 Step -1
             If fgItem.IsSelected(lnI) Then
-                lsRno = fgItem(lnI, 0)
+                lsRno = fgItem(lnI, FGITEM_RNo)
                 ' A row with no Rno has no database record and is only removed from the grid.
                 If lsRno <> "" Then
                     vSQL = "Delete From MenuItem Where RNo = " & SqlNumber(lsRno)
@@ -397,17 +397,17 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Select Case e.Col
-            ' The key column, column 19 and the update date are never editable.
-            Case 0, 19, FGITEM_UpdDate
+            ' The key column and the two date columns are never editable.
+            Case FGITEM_RNo, FGITEM_FileDate, FGITEM_UpdDate
                 e.Cancel = True
                 GoTo ExitProc
         End Select
 
         Select Case gvCustApp
-            ' For this installation only columns 13 and 14 stay editable.
+            ' For this installation only the available time and quantity stay editable.
             Case "DORRALIO"
                 Select Case e.Col
-                    Case 14, 13
+                    Case FGITEM_AvailQty, FGITEM_AvailTime
                     Case Else
                         e.Cancel = True
                 End Select

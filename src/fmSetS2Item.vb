@@ -846,7 +846,7 @@ ErrorHandler:
             If fgItem.IsSelected(I) Then
                 ' Column 0 holds RNo. A row without one is only removed from the grid; nothing is
                 ' deleted in the database.
-                vValue = fgItem.Item(I, 0)
+                vValue = fgItem.Item(I, FGITEM_RNo)
                 If vValue <> "" Then
                     vSQL = "Delete From MenuItem Where RNo = " & vValue
                     goFC.Execute(vSQL)
