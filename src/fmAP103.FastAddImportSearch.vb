@@ -52,7 +52,7 @@ ProcError:
         Dim i As Object
         Dim sItemType As String
         Dim iMax As Integer
-        Dim oNo, oProc As Object
+        Dim oProc As Object
         Dim rs As FitsRS
         Dim sMsg As String = ""
         Dim sTypeNo As String = ""
@@ -122,9 +122,8 @@ ProcError:
                 Else
                     ' The four remark columns are joined with "/" in the order Remark, R1, R2,
                     ' R3, e.g. "A/B/C/D".
-                    oNo = fgItem(i, FGITEM_Remark) & "/" & fgItem(i, FGITEM_R1) &
+                    oMenuItem.Remark = fgItem(i, FGITEM_Remark) & "/" & fgItem(i, FGITEM_R1) &
                          "/" & fgItem(i, FGITEM_R2) & "/" & fgItem(i, FGITEM_R3)
-                    oMenuItem.Remark = oNo
                 End If
 
                 oMenuItem.ItemCode = fgItem(i, FGITEM_ItemCode)
@@ -167,11 +166,11 @@ ProcError:
         fmItemPromo.ShowForm("")
 
     End Sub
-    Private Sub tagPage_SelectedIndexChanged(ByVal sender As System.Object,
+    Private Sub TabPage_SelectedIndexChanged(ByVal sender As System.Object,
                                              ByVal e As System.EventArgs) Handles TabPage.SelectedIndexChanged
         On Error GoTo ProcError
         Dim iRow As Integer
-        Dim sTypeNo, sMsg, sUploadTime, sPrice1, sPrice2, sPrice3, sRemark, sCtrlFlag, sImgFile As String
+        Dim sTypeNo, sMsg, sPriceCap, sPrice1, sPrice2, sPrice3, sRemark, sCtrlFlag, sImgFile As String
         Select Case TabPage.SelectedIndex
             Case 1  '品項資料
                 sTypeNo = fgMenu(fgMenu.Row, FGMENU_TypeNo)
@@ -183,20 +182,20 @@ ProcError:
 
                 ' The Price2 and Price3 columns show only when the category row has a Price2 or
                 ' Price3 caption, and that caption becomes the column header.
-                sUploadTime = fgMenu(fgMenu.Row, FGMENU_Price2Cap)
-                If sUploadTime = "" Then
+                sPriceCap = fgMenu(fgMenu.Row, FGMENU_Price2Cap)
+                If sPriceCap = "" Then
                     fgItem.ColHidden(FGITEM_Price2) = True
                 Else
                     fgItem.ColHidden(FGITEM_Price2) = False
-                    fgItem(0, FGITEM_Price2) = sUploadTime
+                    fgItem(0, FGITEM_Price2) = sPriceCap
                 End If
 
-                sUploadTime = fgMenu(fgMenu.Row, FGMENU_Price3Cap)
-                If sUploadTime = "" Then
+                sPriceCap = fgMenu(fgMenu.Row, FGMENU_Price3Cap)
+                If sPriceCap = "" Then
                     fgItem.ColHidden(FGITEM_Price3) = True
                 Else
                     fgItem.ColHidden(FGITEM_Price3) = False
-                    fgItem(0, FGITEM_Price3) = sUploadTime
+                    fgItem(0, FGITEM_Price3) = sPriceCap
                 End If
 
                 If mvCustItemRemark <> "" Then

@@ -10,19 +10,19 @@ Partial Public Class fmAP103
         On Error GoTo ErrHand
         Dim lcCol, lcRow As Integer
         Dim loItem As FitsRS
-        Dim lcText, lcKey, lcItemName As String, lcSQL, lc2Text As String
+        Dim lcText, lcKey, lcItemName As String, lcSQL, lcOldText As String
         Dim lcMsg As String
-        Dim liErr As String = ""
+        Dim lcBadChar As String = ""
         lcCol = e.Col : lcRow = e.Row
         lcText = fgItem.EditText
-        ' lc2Text is the committed value still in the cell. The edit is compared against it so
+        ' lcOldText is the committed value still in the cell. The edit is compared against it so
         ' that unchanged text saves nothing, logs nothing and leaves UpdDate alone.
-        lc2Text = fgItem.Item(e.Row, e.Col)
+        lcOldText = fgItem.Item(e.Row, e.Col)
         lcKey = fgItem(e.Row, FGITEM_RNo)
         lcMsg = lcCol & "," & lcRow & "," & lcText & "," & lcKey
         lblMsg.Text = lcMsg
         '
-        If lc2Text = lcText Then Exit Sub
+        If lcOldText = lcText Then Exit Sub
         '
         Select Case lcCol
             Case FGITEM_RNo
@@ -98,8 +98,8 @@ Partial Public Class fmAP103
                     e.Cancel = True
                     Exit Sub
                 End If
-                If CheckTextInvE(lcText, liErr) = False Then
-                    lcMsg = _T("輸入內有特殊碼. 請檢查:", "") & liErr
+                If CheckTextInvE(lcText, lcBadChar) = False Then
+                    lcMsg = _T("輸入內有特殊碼. 請檢查:", "") & lcBadChar
                     frmMsg.ShowMsg(lcMsg, "", False)
                     e.Cancel = True
                     Exit Sub
@@ -235,8 +235,8 @@ Partial Public Class fmAP103
                 lcSQL = lcSQL & " Where Rno = " + " " + lcKey
                 FitsDB.goFC.Execute(lcSQL, 0)
                 lcItemName = fgItem.Item(e.Row, FGITEM_ItemName)
-                ' lc2Text is the value before the edit.
-                lcMsg = "[修改品項類別]" & lcItemName & ":" & lc2Text & "->" & lcText
+                ' lcOldText is the value before the edit.
+                lcMsg = "[修改品項類別]" & lcItemName & ":" & lcOldText & "->" & lcText
                 WriteAPLog(App.EXEName, _T("MENU設定", ""), lcMsg, Nothing)
             Case FGITEM_Remark, FGITEM_R1, FGITEM_R2, FGITEM_R3     '備註
                 If CheckCRLF(lcText) = False Then
@@ -371,11 +371,11 @@ ErrHand:
     Private Sub fgNote_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgNote.ValidateEdit
         On Error GoTo ErrHand
         Dim lcCol, lcRow As Integer
-        Dim loItem As FitsRS, lcText As String, lcKey, lc2Text As String, lcSQL As String
+        Dim loItem As FitsRS, lcText As String, lcKey, lcOldText As String, lcSQL As String
         Dim lcMsg As String
         lcCol = e.Col : lcRow = e.Row
         lcText = fgNote.EditText
-        lc2Text = fgNote.Item(e.Row, e.Col)
+        lcOldText = fgNote.Item(e.Row, e.Col)
         lcKey = fgNote.Item(e.Row, FGNOTE_RNo)
         lcMsg = lcCol & "," & lcRow & "," & lcText & "," & lcKey
         lblMsg.Text = lcMsg

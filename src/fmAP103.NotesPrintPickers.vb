@@ -179,7 +179,7 @@ L1:
         Dim vsp As New frmVSPBlank
         Dim i As Integer
 
-        vsp.ResetPage(FGITEM_Remark, "")
+        vsp.ResetPage(10, "")
         With vsp.vsp
             ' '#' separates columns and ';' ends a row in every line string built below. Any of
             ' these characters inside a name, note or remark is read as a separator.
@@ -211,8 +211,8 @@ L1:
 
             vsp.AddFGLine(vText)
 
-            ' Six widths for the six fields of a category line: "No.", ListNo, three type notes
-            ' and the remark label.
+            ' Six widths for the six fields of a category line: "No.", the category name, three
+            ' price captions and the remark label.
             Dim vFGFieldSize As String = "600#^2500#^1000#^1000#^1000#^1400;"
 
             Dim rs As FitsRS
@@ -236,14 +236,14 @@ L1:
             Dim vSetMenuNote As String
             For i = 1 To fgMenu.Rows - 1
                 Dim vTypeNo As Object = fgMenu.Item(i, FGMENU_TypeNo)
-                Dim vListNo As Object = fgMenu.Item(i, FGMENU_TypeName)
-                Dim vTypeNote1 As Object = fgMenu.Item(i, FGMENU_Price1Cap)
-                Dim vTypeNote2 As Object = fgMenu.Item(i, FGMENU_Price2Cap)
-                Dim vTypeNote3 As Object = fgMenu.Item(i, FGMENU_Price3Cap)
-                vPrtStr = "No.#" & vListNo
-                vPrtStr = vPrtStr & "#" & vTypeNote1
-                vPrtStr = vPrtStr & "#" & vTypeNote2
-                vPrtStr = vPrtStr & "#" & vTypeNote3
+                Dim vTypeName As Object = fgMenu.Item(i, FGMENU_TypeName)
+                Dim vPrice1Cap As Object = fgMenu.Item(i, FGMENU_Price1Cap)
+                Dim vPrice2Cap As Object = fgMenu.Item(i, FGMENU_Price2Cap)
+                Dim vPrice3Cap As Object = fgMenu.Item(i, FGMENU_Price3Cap)
+                vPrtStr = "No.#" & vTypeName
+                vPrtStr = vPrtStr & "#" & vPrice1Cap
+                vPrtStr = vPrtStr & "#" & vPrice2Cap
+                vPrtStr = vPrtStr & "#" & vPrice3Cap
                 vPrtStr = vPrtStr & _T("#備註;", "")
 
                 vsp.AddFGLine(vPrtStr)
@@ -508,7 +508,7 @@ L1:
 
         If fgItem.Row >= 1 Then
             Dim vRNo As Integer
-            Dim vItemType, vItemNo, vItemName As String
+            Dim vItemType, vItemName As String
             Dim vNewItemType As String = ""
             Dim frmC As New frmCombo
             With frmC
@@ -555,11 +555,11 @@ L1:
                 fgItem.Item(fgItem.Row, FGITEM_UpdDate) = vNewUpdDate
             End If
 
-            ' The log line is written even when no row matched. It pairs column 3 of the row with
-            ' the new type after ":=>".
-            vItemNo = fgItem.Item(fgItem.Row, FGITEM_ItemName)
+            ' The log line is written even when no row matched. It pairs the item name with the
+            ' new type after ":=>".
+            vItemName = fgItem.Item(fgItem.Row, FGITEM_ItemName)
             vProgID = ":=>" & vItemType
-            vProgID = "[修改品項類別]" & vItemNo & vProgID
+            vProgID = "[修改品項類別]" & vItemName & vProgID
             bmADODB.WriteAPLog(App.EXEName, _T("MENU設定", ""), vProgID)
 
         End If

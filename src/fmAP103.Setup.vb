@@ -383,14 +383,12 @@ ErrorHandler:
         End If
     End Sub
 
-    Private Sub fmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub fmAP103_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim strTmp As String
-        strTmp = Format(Now, "HH:mm:ss")
-        lblMode.Text = strTmp
+        lblMode.Text = Format(Now, "HH:mm:ss")
     End Sub
 
     ''' <summary>
@@ -400,25 +398,23 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim vArray() As String
-        Dim lvRow As Object
 
-        lvRow = pvRow
         ' The remark cell is split on "/", the same separator as the CustItemRemark headers. The
         ' first part stays in Remark and the next three go to R1 (16), R2 and R3. Example:
         ' "AN/L/Hot/Less" gives Remark "AN", R1 "L", R2 "Hot", R3 "Less". Parts after the fourth
         ' are dropped.
-        vArray = Split(fgItem(CInt(lvRow), FGITEM_Remark), "/")     '2012/12/17 將Seperator從,改成/
+        vArray = Split(fgItem(CInt(pvRow), FGITEM_Remark), "/")     '2012/12/17 將Seperator從,改成/
         If UBound(vArray) < 0 Then
         Else
-            fgItem(CInt(lvRow), FGITEM_Remark) = vArray(0)
+            fgItem(CInt(pvRow), FGITEM_Remark) = vArray(0)
             If UBound(vArray) > 0 Then
-                fgItem(CInt(lvRow), FGITEM_R1) = vArray(1)
+                fgItem(CInt(pvRow), FGITEM_R1) = vArray(1)
             End If
             If UBound(vArray) > 1 Then
-                fgItem(CInt(lvRow), FGITEM_R2) = vArray(2)
+                fgItem(CInt(pvRow), FGITEM_R2) = vArray(2)
             End If
             If UBound(vArray) > 2 Then
-                fgItem(CInt(lvRow), FGITEM_R3) = vArray(3)
+                fgItem(CInt(pvRow), FGITEM_R3) = vArray(3)
             End If
 
         End If

@@ -49,8 +49,8 @@ ErrHand:
     Private Sub cmdSetS2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSetS2.Click
         On Error GoTo ErrHand
         Dim vrow As Integer
-        Dim vItemNo As String
-        Dim vItemname As String
+        Dim vItemName As String
+        Dim vTypeNo As String
         Dim vMsgStr As String
         Dim vPGID As String
         vMsgStr = ""
@@ -58,16 +58,16 @@ ErrHand:
         ' With no data row current, the click does nothing.
         If fgItem.Row >= 1 Then
             vrow = fgItem.Row
-            vItemNo = fgItem(vrow, FGITEM_ItemName)
-            vItemname = fgItem(vrow, FGITEM_TypeNo)
-            Dim vTypeNo As String
-            vTypeNo = fgItem(vrow, FGITEM_ItemType)
+            vItemName = fgItem(vrow, FGITEM_ItemName)
+            vTypeNo = fgItem(vrow, FGITEM_TypeNo)
+            Dim vItemType As String
+            vItemType = fgItem(vrow, FGITEM_ItemType)
             '************************************************************
             If gvProdAPP <> "Y" Then
 
                 ' When gvProdAPP is not "Y", side dishes are allowed only for S1, SN, MM and SP;
                 ' the empty Case branches let those types fall through to the form.
-                Select Case vTypeNo
+                Select Case vItemType
                     Case "S1"
                     Case "SN"
                     Case "MM"
@@ -84,7 +84,7 @@ ErrHand:
                 fmSetS2Item.lblMsg.Text = _T("未設定S1時, 點餐時無法自動帶出", "")
             End If
 
-            Call fmSetS2Item.ShowForm(vItemNo, vItemname)
+            Call fmSetS2Item.ShowForm(vItemName, vTypeNo)
             Exit Sub
         End If
 ExitHand:
@@ -183,7 +183,7 @@ ErrHand:
         Dim i
         Dim vMsgStr As String
         Dim vPGID As String
-        Dim vItemNo, vItemName, vItemName2, vTypeName
+        Dim vItemNo, vItemName, vItemName2, vTypeNo
         Dim vOldCnt As Integer
         vMsgStr = ""
         vPGID = ""
@@ -199,7 +199,7 @@ ErrHand:
         Me.Cursor = Cursors.WaitCursor
 
         For i = 1 To fg5.Rows - 1
-            vTypeName = fg5.Item(i, 0)
+            vTypeNo = fg5.Item(i, 0)
             ' Grid columns are read as follows: 0 is the TypeNo, 3 is the new name, and 4 is the
             ' old name matched in OrderI.
             vItemNo = fg5.Item(i, 1)
@@ -211,7 +211,7 @@ ErrHand:
             ' Every OrderI row with the old name is renamed and moved to the row's TypeNo; vOldCnt
             ' receives the number of rows changed.
             vSQL = "UPDATE OrderI Set ItemName = " & QuotStr(vItemName, False)
-            vSQL = vSQL & " , TypeNo = " & ValFS(vTypeName)
+            vSQL = vSQL & " , TypeNo = " & ValFS(vTypeNo)
             vSQL = vSQL & " WHERE ItemName = " & QuotStr(vItemName2, False)
             '************************************************************
             goFC.Execute(vSQL, vOldCnt)
@@ -316,7 +316,7 @@ ErrHand:
 
         vSQL = "select RNO,TypeNo, ListNo ,ItemNote, Remark "
         vSQL = vSQL & " ,FileDate,updDate from MENUNOTE"
-        vSQL = vSQL & " Where TypeNo = " & ValFS(CStr(mcAUTONOTE_TYPE))
+        vSQL = vSQL & " Where TypeNo = " & ValFS(mcAUTONOTE_TYPE)
         vSQL = vSQL & "   and Remark = " & QuotStr(Me.txtItemName.Text, False)
         vSQL = vSQL & " order by ListNo"
         ' The grid is reloaded from the table so that it shows only the notes that remain.
@@ -453,7 +453,7 @@ ErrHand:
         Dim vPGID As String
 
         Dim vPreMaxNo
-        Dim i, vSelCount, CurRow
+        Dim i, vSelCount, vRNo
         Dim vMaxNo
         vMsgStr = ""
         vPGID = ""
@@ -472,11 +472,11 @@ ErrHand:
                 If vPreMaxNo < 1 Then vPreMaxNo = 1
             Else
                 ' Column 0 holds the MENUITEM RNo used as the update key.
-                CurRow = fgItem.Item(i, FGITEM_RNo)
-                vMaxNo = ValFS(vPreMaxNo + vSelCount - 1)
+                vRNo = fgItem.Item(i, FGITEM_RNo)
+                vMaxNo = vPreMaxNo + vSelCount - 1
                 vSQL = "UPDATE MENUITEM Set ItemNo = " & vMaxNo
                 vSQL = vSQL & " , UpdDate = " & gGetDate
-                vSQL = vSQL & " WHERE RNo = " & CurRow
+                vSQL = vSQL & " WHERE RNo = " & vRNo
                 goFC.Execute(vSQL, vRecAffected)
                 Call DoEvents()
                 fgItem(i, FGITEM_ItemNo) = vMaxNo

@@ -15,13 +15,13 @@ Partial Public Class fmAP103
         ' Row 0 is the header, so only data rows are accepted.
         If R < 1 Or R >= fgItem.Rows Then Exit Sub
 
-        Dim PID, NewCtrlFlag As String
+        Dim TypeNo, ItemName As String
         Dim CtrlFlag = ""
 
-        PID = fgItem(R, FGITEM_TypeNo)
-        NewCtrlFlag = fgItem(R, FGITEM_ItemName)
+        TypeNo = fgItem(R, FGITEM_TypeNo)
+        ItemName = fgItem(R, FGITEM_ItemName)
 
-        If frmSetS2_LV.ShowPick(PID, NewCtrlFlag, CtrlFlag) = True Then
+        If frmSetS2_LV.ShowPick(TypeNo, ItemName, CtrlFlag) = True Then
             ' The grid is updated only when the dialog is confirmed.
             fgItem(R, FGITEM_CtrlFlag) = CtrlFlag
         End If
@@ -155,7 +155,7 @@ Err_Rtn:
     Private Sub cmdUnStopItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUnStopItem.Click
         Dim ReturnCode As String = "", lID As String
         Dim cmd As String
-        Dim ItemNo As String = "", Msg As String
+        Dim ItemName As String = "", Msg As String
         Dim i As Integer
 
         On Error GoTo Err_Rtn
@@ -171,13 +171,13 @@ Err_Rtn:
         Dim PosErrMsg As String
         PosErrMsg = ""
 
-        ItemNo = fg5(i, 0)
+        ItemName = fg5(i, 0)
 
-        ' The item number is quoted so it passes as one command-line argument.
-        cmd = "unstop " + QuotStrDQ(ItemNo)
+        ' The item name is quoted so it passes as one command-line argument.
+        cmd = "unstop " + QuotStrDQ(ItemName)
         Call StartProg("C:\GoBK\GoMenu.exe", cmd, 0)   '取消雲端停售
-        WriteLog("取消雲端停售:" + ItemNo)
-        DisplblMsg(lblMsg, ItemNo + ":" + "取消雲端停售完成", 0)
+        WriteLog("取消雲端停售:" + ItemName)
+        DisplblMsg(lblMsg, ItemName + ":" + "取消雲端停售完成", 0)
 
 Exit_Err_Rtn:
         On Error Resume Next

@@ -256,30 +256,30 @@ ErrHand:
     Private Sub cmdCopy_Click(sender As Object, e As System.EventArgs) Handles cmdCopy.Click
         Dim vMsg As String
         Dim vRow As Object
-        Dim mvMenuNote As MENUNOTE
-        Dim vValue As Object
+        Dim vMenuNote As MENUNOTE
+        Dim vTypeNo As Object
 
         On Error GoTo ErrHand
 
         If fgNote.Row >= 1 Then
-            mvMenuNote = New MENUNOTE
-            vValue = fgNote(fgNote.Row, FGNOTE_TypeNo)
-            mvMenuNote.ListNo = fgNote(fgNote.Row, FGNOTE_ListNo)
-            mvMenuNote.ItemNote = fgNote(fgNote.Row, FGNOTE_ItemNote)
-            mvMenuNote.Remark = fgNote(fgNote.Row, FGNOTE_Remark)
+            vMenuNote = New MENUNOTE
+            vTypeNo = fgNote(fgNote.Row, FGNOTE_TypeNo)
+            vMenuNote.ListNo = fgNote(fgNote.Row, FGNOTE_ListNo)
+            vMenuNote.ItemNote = fgNote(fgNote.Row, FGNOTE_ItemNote)
+            vMenuNote.Remark = fgNote(fgNote.Row, FGNOTE_Remark)
             For vRow = 1 To fgMenu.Rows - 1
-                mvMenuNote.TypeNo = fgMenu(vRow, FGMENU_TypeNo)
-                If mvMenuNote.TypeNo = vValue Then Continue For
+                vMenuNote.TypeNo = fgMenu(vRow, FGMENU_TypeNo)
+                If vMenuNote.TypeNo = vTypeNo Then Continue For
                 vSQL = "Select Count(*) AS CountDup From MENUNOTE"
-                vSQL &= " WHERE TypeNo = " & mvMenuNote.TypeNo
-                vSQL &= "   AND ItemNote = " & QuotStr(mvMenuNote.ItemNote)
+                vSQL &= " WHERE TypeNo = " & vMenuNote.TypeNo
+                vSQL &= "   AND ItemNote = " & QuotStr(vMenuNote.ItemNote)
                 With goFC.Execute(vSQL)
                     If ValFS(.Item("CountDup") & "") > 0 Then Continue For
                 End With
-                If mvMenuNote.AddNew(goFC) = False Then
+                If vMenuNote.AddNew(goFC) = False Then
                     Exit For
                 Else
-                    vMsg = _T("新增口味") & "(" & mvMenuNote.ItemNote & ")" & _T("到類別") & ":" & mvMenuNote.TypeNo
+                    vMsg = _T("新增口味") & "(" & vMenuNote.ItemNote & ")" & _T("到類別") & ":" & vMenuNote.TypeNo
                     DisplblMsg(lblMsg, vMsg)
                 End If
             Next
@@ -301,7 +301,7 @@ ErrHand:
         Dim vRow As Object
         Dim vTypeNo As String = ""
         Dim vTypeName As String = ""
-        Dim mvMenuNote As MENUNOTE
+        Dim vMenuNote As MENUNOTE
 
         On Error GoTo ErrHand
         vSQL = "Select TypeNo, TypeName From MENUTYPE"
@@ -313,16 +313,16 @@ ErrHand:
         vSQL = "DELETE FROM MENUNOTE"
         vSQL &= " WHERE TypeNo = " & vTypeNo
         goFC.Execute(vSQL)
-        mvMenuNote = New MENUNOTE
-        mvMenuNote.TypeNo = vTypeNo
+        vMenuNote = New MENUNOTE
+        vMenuNote.TypeNo = vTypeNo
         For vRow = 1 To fgNote.Rows - 1
-            mvMenuNote.ListNo = fgNote(vRow, FGNOTE_ListNo)
-            mvMenuNote.ItemNote = fgNote(vRow, FGNOTE_ItemNote)
-            mvMenuNote.Remark = fgNote(vRow, FGNOTE_Remark)
-            If mvMenuNote.AddNew(goFC) = False Then
+            vMenuNote.ListNo = fgNote(vRow, FGNOTE_ListNo)
+            vMenuNote.ItemNote = fgNote(vRow, FGNOTE_ItemNote)
+            vMenuNote.Remark = fgNote(vRow, FGNOTE_Remark)
+            If vMenuNote.AddNew(goFC) = False Then
                 Exit For
             Else
-                vMsg = _T("新增口味") & "(" & mvMenuNote.ItemNote & ")" & _T("到類別") & ":" & mvMenuNote.TypeNo
+                vMsg = _T("新增口味") & "(" & vMenuNote.ItemNote & ")" & _T("到類別") & ":" & vMenuNote.TypeNo
                 DisplblMsg(lblMsg, vMsg)
             End If
         Next

@@ -12,20 +12,20 @@ Partial Public Class fmAP103
         Dim lsSQL As String
         Dim lsKey As String
         Dim loRR As FitsRS
-        Dim lsCol As Integer
-        Dim lsRow As Integer
+        Dim lnCol As Integer
+        Dim lnRow As Integer
         Dim lsValue As String
         Dim lsOldValue As String
         Dim lsRno As String
-        lsCol = e.Col
-        lsRow = e.Row
+        lnCol = e.Col
+        lnRow = e.Row
         lsValue = fgMenu.EditText
         ' During ValidateEdit the cell still holds the committed value and EditText holds the new
         ' one.
         lsOldValue = fgMenu(e.Row, e.Col)
 
         lsRno = fgMenu(e.Row, FGMENU_Rno)
-        lsKey = CStr(lsCol) & "," & CStr(lsRow) & "," & lsValue & "," & lsRno
+        lsKey = lnCol & "," & lnRow & "," & lsValue & "," & lsRno
         lblMsg.Text = lsKey
 
         If lsOldValue = lsValue Then
@@ -162,7 +162,7 @@ Partial Public Class fmAP103
         lsSQL = lsSQL & " Where Rno =  " & lsRno
         loRR = goFC.Execute(lsSQL)
 
-        fgMenu(lsRow, FGMENU_upddate) = loRR("UpdDate")
+        fgMenu(lnRow, FGMENU_upddate) = loRR("UpdDate")
 
 ExitProc:
         On Error Resume Next
@@ -177,7 +177,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         Dim loRR As FitsRS
         Dim lsSQL As String
-        Dim lsRow As Integer
+        Dim lnRow As Integer
         Dim lsRno As String
         Dim lsTypeNo As String
         Dim lsTypeName As String
@@ -186,7 +186,7 @@ ErrorHandler:
         Dim lsNoteRemark As Object
         Dim lsItemType As Object
         Dim lsAPLogMsg As String
-        lsRow = fgMenu.Row
+        lnRow = fgMenu.Row
         lsRno = fgMenu(fgMenu.Row, FGMENU_Rno)
         lsTypeNo = fgMenu(fgMenu.Row, FGMENU_TypeNo)
         lsTypeName = fgMenu(fgMenu.Row, FGMENU_TypeName)
@@ -251,10 +251,10 @@ ErrorHandler:
         ' Row is reset to 0 first, then clamped. For example, with 5 rows, deleting row 4 leaves 4
         ' rows, so row 3 is selected.
         fgMenu.Row = 0
-        If lsRow > fgMenu.Rows - 1 Then
+        If lnRow > fgMenu.Rows - 1 Then
             fgMenu.Row = fgMenu.Rows - 1
         Else
-            fgMenu.Row = lsRow
+            fgMenu.Row = lnRow
         End If
 
 ExitProc:
@@ -273,28 +273,28 @@ ErrorHandler:
     Private Sub cmdAddMenuItem_Click(sender As Object, e As System.EventArgs) Handles cmdAddMenuItem.Click
         On Error GoTo ErrorHandler
         Dim lsType As String
-        Dim lsRno As String
+        Dim lsItemNo As String
         Dim loRR As FitsRS
         lsType = SqlNumber(fgMenu(fgMenu.Row, FGMENU_TypeNo))
-        lsRno = ""
+        lsItemNo = ""
         'Get 該類別最大項序號
         vSQL = "select max(ItemNo) as maxNO FROM MENUITEM where TypeNo = " & lsType
         loRR = goFC.Execute(vSQL)
         If loRR.EOF Then
-            lsRno = "1"
+            lsItemNo = "1"
         Else
-            lsRno = loRR(0) & ""
-            If Val(lsRno) > 0 Then
-                lsRno = Val(lsRno) + 1
+            lsItemNo = loRR(0) & ""
+            If Val(lsItemNo) > 0 Then
+                lsItemNo = Val(lsItemNo) + 1
             Else
-                lsRno = "1"
+                lsItemNo = "1"
             End If
         End If
         vSQL = "Insert Into MenuItem ( TypeNo , ItemNo , ItemName , Price1 , Kptype, itemtype, ctrlflag, remark  ) values ("
         vSQL = vSQL & lsType
-        vSQL = vSQL & " , " & lsRno
+        vSQL = vSQL & " , " & lsItemNo
         ' The default name is the caption followed by the new item number.
-        vSQL = vSQL & " , " & QuotStr(_T("品項") & lsRno)
+        vSQL = vSQL & " , " & QuotStr(_T("品項") & lsItemNo)
         vSQL = vSQL & " , 0"
         vSQL = vSQL & " , " & QuotStr("K")
         vSQL = vSQL & " , '', '', '' )"
@@ -327,10 +327,10 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         Dim lsConsMsg As String
         Dim lsRno As String
-        Dim lsRow As Integer
+        Dim lnRow As Integer
         Dim lnI As Integer
         Dim lnCnt As Integer
-        lsRow = fgItem.Row
+        lnRow = fgItem.Row
         If fgItem.Row < 1 Then
             GoTo ExitProc
         End If
@@ -342,7 +342,7 @@ ErrorHandler:
         lsConsMsg = lsConsMsg & _T("確定要刪除選取資料嗎?")
         ' Only the current row's name is shown, even when several rows are selected; the count is
         ' appended below.
-        lsConsMsg = lsConsMsg & vbCrLf & "=>" & fgItem(lsRow, FGITEM_ItemName) '20160414 確認刪除內容
+        lsConsMsg = lsConsMsg & vbCrLf & "=>" & fgItem(lnRow, FGITEM_ItemName) '20160414 確認刪除內容
         If fgItem.SelectedRows > 1 Then
             lsConsMsg = lsConsMsg & _T("(共") & fgItem.SelectedRows & _T("筆)")
         End If
@@ -371,10 +371,10 @@ ErrorHandler:
         Next lnI
 
         fgItem.Row = 0
-        If lsRow > fgItem.Rows - 1 Then
+        If lnRow > fgItem.Rows - 1 Then
             fgItem.Row = fgItem.Rows - 1
         Else
-            fgItem.Row = lsRow
+            fgItem.Row = lnRow
         End If
 
         lsConsMsg = _T("共刪除資料筆數:") & lnCnt
