@@ -257,14 +257,12 @@ L1:
         Resume Next
     End Sub
 
-    Private Sub fmBlank_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub fmMenuDisp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim aTmp As String
-        aTmp = Format(Now, "HH:mm:ss")
-        lblMode.Text = aTmp
+        lblMode.Text = Format(Now, "HH:mm:ss")
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click

@@ -267,15 +267,15 @@ ErrorHandler:
         '----------------------------------------
         vItemType = sKPTYPE
         vRowNo = mGrid.Row
-        Dim vRno2 As Integer = Convert.ToInt32(ValFS(fgItem.Item(fgItem.Row, "RNo")))
-        If vRno2 >= 0 Then
+        Dim vRNo As Integer = Convert.ToInt32(ValFS(fgItem.Item(fgItem.Row, "RNo")))
+        If vRNo >= 0 Then
             ' Resume Next lets a failed update leave the grid cell unchanged instead of jumping to
             ' ErrorHandler. Err.Number is checked right after.
             On Error Resume Next
             Err.Number = 0
             vSQL = "UPDATE MENUITEM Set KPType = " & QuotStr(vItemType)
             vSQL = vSQL & " , UpdDate = " & goFC.GetDateString
-            vSQL = vSQL & " WHERE RNo = " & vRno2
+            vSQL = vSQL & " WHERE RNo = " & vRNo
             goFC.Execute(vSQL, vRecAffected)
             If Err.Number = 0 Then
                 fgItem.Item(fgItem.Row, "KPType") = vItemType
@@ -696,7 +696,7 @@ ErrorHandler:
 
             vRNo = mGrid.Item(I, "RNo")
             ' The second selected row gets base + 1, the third base + 2, and so on.
-            Dim vNewItemNo As Integer = Convert.ToInt32(ValFS(Convert.ToString(vBaseItem + vSetItemNo - 1)))
+            Dim vNewItemNo As Integer = vBaseItem + vSetItemNo - 1
             vSQL = "UPDATE MENUITEM Set ItemNo = " & vNewItemNo
             vSQL = vSQL & " , UpdDate = " & goFC.GetDateString
             vSQL = vSQL & " WHERE RNo = " & vRNo

@@ -141,53 +141,53 @@ ErrHand:
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         On Error GoTo ErrHand
         Dim i As Integer
-        Dim vT As String
-        Dim vV As String
-        Dim vOneCtrlFlag As String
+        Dim vSetLV As String
+        Dim vMark As String
+        Dim vQty As String
         Dim _ErrMsg As String
 
         ' With no tier rows there is nothing to save. The dialog stays open, and ShowPick returns
         ' False unless a save happened.
         If _grid.Rows = 1 Then Exit Sub
 
-        vT = ""
+        vSetLV = ""
 
         '檢查數量設定為0
         For i = 1 To _grid.Rows - 1
-            vOneCtrlFlag = _grid(i, 1)
+            vQty = _grid(i, 1)
             ' The first quantity at or below zero aborts the whole save. Nothing is written and
             ' the dialog stays open.
-            If ValFS(vOneCtrlFlag) <= 0 Then
+            If ValFS(vQty) <= 0 Then
                 _ErrMsg = "需設定附餐階層數量或數量不可為0:" & _grid(i, 0)
                 frmMsg.ShowMsg(_ErrMsg, "", False)
                 Exit Sub
             End If
 
             If _grid(i, 2) = "V" Then
-                vV = "="
+                vMark = "="
             Else
-                vV = ""
+                vMark = ""
             End If
 
             '依固定格式串SetLV
             '餐號/餐號... =表強制點餐 
-            If vT = "" Then
+            If vSetLV = "" Then
                 ' Builds SetLV from the quantities in grid row order, joined by "/", with "="
                 ' after a mandatory tier. For example, quantities 2 (mandatory) and 1 give "2=/1".
                 ' Tier names are not stored, so a tier is identified only by its position.
-                vT = vOneCtrlFlag & vV
+                vSetLV = vQty & vMark
             Else
-                vT = vT & "/" & vOneCtrlFlag & vV
+                vSetLV = vSetLV & "/" & vQty & vMark
             End If
 
         Next
 
-        vSQL = "update menuitem set ctrlflag = " & QuotStr(vT, False)
+        vSQL = "update menuitem set ctrlflag = " & QuotStr(vSetLV, False)
         vSQL = vSQL & " where typeno = " & ValFS(mvTypeNo)
         vSQL = vSQL & " and itemname = " & QuotStr(mvItemName, False)
         goFC.Execute(vSQL, 0)
 
-        mvSetLV = vT
+        mvSetLV = vSetLV
 
         WriteLog(vSQL)
 
