@@ -40,7 +40,7 @@ Module bmMenuProc
         ' split on bare commas, so no field may contain a comma. Fields 0 to 12 are always read,
         ' so a header with fewer than 13 columns raises on the first matching row and ends the run
         ' through ErrorHand.
-        Dim udt As Integer = UBound(cmArr) + 1
+        Dim headerCols As Integer = UBound(cmArr) + 1
 
         If cmArr(0) <> "TypeNo" Or cmArr(1) <> "ItemNo" Or cmArr(2) <> "ItemName" Then
             logMsg = _T("變價檔第一行欄位名稱錯誤")
@@ -61,7 +61,7 @@ Module bmMenuProc
             cmLine = objReader.ReadLine()
             cmArr = Split(cmLine, ",")
 
-            If UBound(cmArr) + 1 <> udt Then
+            If UBound(cmArr) + 1 <> headerCols Then
                 logMsg = _T("變價檔資料格式錯誤, Line:") & csvLen + 1
                 WriteLog(logMsg)
                 errMsg = errMsg & logMsg & vbNewLine
@@ -134,7 +134,7 @@ Module bmMenuProc
             End If
 
             ' A 14th column, when the header has one, supplies the image file.
-            If udt > 13 Then MI.ImgFile = UnQuot(cmArr(13))
+            If headerCols > 13 Then MI.ImgFile = UnQuot(cmArr(13))
 
             ' For TALNONOR, an ItemCode identifies the item across all types. When the code
             ' already exists, only the name and the three prices are rewritten, and this applies
@@ -187,8 +187,7 @@ Module bmMenuProc
                         vSQL = vSQL & "   And ItemNo < 900 "
                         cmDS = goFC.Execute(vSQL)
                         ' A Null maximum becomes an empty string before ValFS.
-                        Dim i As Integer = CInt(ValFS(cmDS!MaxNo & "") + 1)
-                        MI.ItemNo = i
+                        MI.ItemNo = CInt(ValFS(cmDS!MaxNo & "") + 1)
                     End If
                     '資料不存在,則新增
                     If Not (MI.AddNew(goFC)) Then
@@ -268,7 +267,7 @@ ErrorHand:
         Dim cmFlag As String
         Dim cmTypeN As String
         Dim insValstring As String = ""
-        Dim cmDo As String
+        Dim cmItemType As String
         Dim cmItemN As String
         Dim valstr As String
 
@@ -279,7 +278,7 @@ ErrorHand:
         'TypeNo,ItemNo,ItemName
         Dim cmLine_Arr() As String
         Dim cmLine_Last As Integer = 0
-        Dim iTYPENO As Integer
+        Dim iField As Integer
         Dim typeNoLoc As Integer
         Dim ctrlFlagLoc As Integer
         Dim typeNameLoc As Integer
@@ -314,18 +313,18 @@ ErrorHand:
                 cmLine_Arr = Split(valstr, ",")
 
 
-                Dim sArrTtitle As String
+                Dim sArrTitle As String
 
-                For iTYPENO = 0 To UBound(cmLine_Arr)
+                For iField = 0 To UBound(cmLine_Arr)
                     If Trim(tableString) = "MENUTYPE" Then
-                        sArrTtitle = UCase(cmLine_Arr(iTYPENO))
-                        Select Case sArrTtitle
+                        sArrTitle = UCase(cmLine_Arr(iField))
+                        Select Case sArrTitle
                             Case "TYPENO"
-                                typeNoLoc = iTYPENO
+                                typeNoLoc = iField
                             Case "TYPENAME"
-                                typeNameLoc = iTYPENO
+                                typeNameLoc = iField
                             Case "CTRLFLAG"
-                                ctrlFlagLoc = iTYPENO
+                                ctrlFlagLoc = iField
                                 ' CTRLFLAG is left out of the field list here, and its value is
                                 ' skipped below, so the column and value lists stay aligned.
                                 Continue For
@@ -333,25 +332,25 @@ ErrorHand:
                     End If
 
                     If Trim(tableString) = "MENUITEM" Then
-                        sArrTtitle = UCase(cmLine_Arr(iTYPENO))
-                        Select Case sArrTtitle
+                        sArrTitle = UCase(cmLine_Arr(iField))
+                        Select Case sArrTitle
                             Case "ITEMNAME"
-                                itemNameLoc = iTYPENO
+                                itemNameLoc = iField
                             Case "ITEMTYPE"
-                                itemTypeLoc = iTYPENO
+                                itemTypeLoc = iField
                         End Select
                     End If
 
-                    If Not IsColumnName(cmLine_Arr(iTYPENO)) Then
+                    If Not IsColumnName(cmLine_Arr(iField)) Then
                         logMsg = _T("類別更新檔欄位名稱錯誤")
                         WriteAPLog(App.EXEName, _T("變價作業"), logMsg, Nothing)
                         GoTo ExitHere
                     End If
 
-                    If iTYPENO = 0 Then
+                    If iField = 0 Then
                         insFieldstring = cmLine_Arr(0)
                     Else
-                        insFieldstring = insFieldstring & "," & cmLine_Arr(iTYPENO)
+                        insFieldstring = insFieldstring & "," & cmLine_Arr(iField)
                     End If
                 Next
 
@@ -425,10 +424,10 @@ ErrorHand:
                     insValstring = insValstring & "," & SqlLiteral(cmLine_Arr(iCols))
                 End If
             Next
-            cmDo = UnQuot(cmLine_Arr(itemTypeLoc))
+            cmItemType = UnQuot(cmLine_Arr(itemTypeLoc))
 
 
-            If cmDo = "S1" Or cmDo = "SN" Then
+            If cmItemType = "S1" Or cmItemType = "SN" Then
 
                 cmItemN = SqlLiteral(cmLine_Arr(itemNameLoc))
 
