@@ -65,8 +65,8 @@ L1:
         Const C_METHOD As String = "SelectType"
         SelectType = False
         mvFlag_OK = ""
-        Dim mvRS As FitsRS
-        Dim aWork, mWork As Object
+        Dim aRS As FitsRS
+        Dim aWork As Object
 
         ' Only three columns (TypeNo, TypeName, Remark) are used here, and these rows carry no "X"
         ' mark.
@@ -75,15 +75,14 @@ L1:
         vSQL = "SELECT TypeNo, TypeName, Remark "
         vSQL = vSQL & " From MENUTYPE "
         vSQL = vSQL & "   ORDER BY TypeNo"
-        mvRS = goFC.Execute(vSQL, 0)
-        While mvRS.EOF = False
-            mWork = mvRS("TypeNo") & ""
-            aWork = mWork & vbTab
-            aWork = aWork & mvRS("TypeName") & vbTab
-            aWork = aWork & mvRS("Remark")
+        aRS = goFC.Execute(vSQL, 0)
+        While aRS.EOF = False
+            aWork = aRS("TypeNo") & vbTab
+            aWork = aWork & aRS("TypeName") & vbTab
+            aWork = aWork & aRS("Remark")
             Me.fgList.AddItem(aWork)
 
-            mvRS.MoveNext()
+            aRS.MoveNext()
         End While
 
 
@@ -147,10 +146,10 @@ L0:
 
         Const C_METHOD As String = "ItemDisp"
 
-        Dim mvRSA As FitsRS
-        Dim mvRSB As FitsRS
-        Dim mvWork As Object
-        Dim mvWorkA As Object
+        Dim aRSType As FitsRS
+        Dim aRSItem As FitsRS
+        Dim aWork As Object
+        Dim aTypeNo As Object
 
         ' Setting Rows to 1 keeps only the fixed header row 0. That is why the handlers reject row
         ' numbers below 1.
@@ -161,13 +160,13 @@ L0:
         vSQL = "SELECT TypeNo, TypeName, Remark "
         vSQL = vSQL & " From MENUTYPE "
         vSQL = vSQL & "   ORDER BY TypeNo"
-        mvRSA = goFC.Execute(vSQL, 0)
-        While mvRSA.EOF = False
-            mvWorkA = mvRSA("TypeNo") & ""
-            mvWork = mvWorkA & vbTab
-            mvWork = mvWork & mvRSA("TypeName") & vbTab
-            mvWork = mvWork & mvRSA("Remark")
-            Me.fgList.AddItem(mvWork)
+        aRSType = goFC.Execute(vSQL, 0)
+        While aRSType.EOF = False
+            aTypeNo = aRSType("TypeNo") & ""
+            aWork = aTypeNo & vbTab
+            aWork = aWork & aRSType("TypeName") & vbTab
+            aWork = aWork & aRSType("Remark")
+            Me.fgList.AddItem(aWork)
             ' Category rows are outline nodes tagged "X", and item rows are tagged "I".
             ' cmdOK_Click and fgList_Click tell the two kinds apart by these marks.
             Me.fgList.IsSubtotal(Me.fgList.Rows - 1) = True
@@ -177,28 +176,28 @@ L0:
             vSQL = "SELECT ItemNo, ItemName, "
             vSQL = vSQL & "    ItemCode, KPtype , ImgFile, Remark"
             vSQL = vSQL & "  From MENUITEM"
-            vSQL = vSQL & "  WHERE TypeNo = " & ValFS(mvWorkA)
+            vSQL = vSQL & "  WHERE TypeNo = " & ValFS(aTypeNo)
             vSQL = vSQL & "    ORDER BY ItemNo"
-            mvRSB = goFC.Execute(vSQL, 0)
-            While mvRSB.EOF = False
+            aRSItem = goFC.Execute(vSQL, 0)
+            While aRSItem.EOF = False
 
                 ' Column 0 of an item row repeats its TypeNo. cmdOK_Click and fgList_Click read
                 ' TypeNo from column 0 and the name from column 2, so the column order here is
                 ' fixed.
-                mvWork = mvWorkA & vbTab   'Keep TypeNo for Update DB
-                mvWork = mvWork & mvRSB("ItemNo") & vbTab
-                mvWork = mvWork & mvRSB("ItemName") & vbTab         '顯示品相
-                mvWork = mvWork & mvRSB("KPtype") & vbTab
-                mvWork = mvWork & mvRSB("Remark") & vbTab
-                mvWork = mvWork & mvRSB("ItemCode") & vbTab
-                mvWork = mvWork & mvRSB("ImgFile") & vbTab
+                aWork = aTypeNo & vbTab   'Keep TypeNo for Update DB
+                aWork = aWork & aRSItem("ItemNo") & vbTab
+                aWork = aWork & aRSItem("ItemName") & vbTab         '顯示品相
+                aWork = aWork & aRSItem("KPtype") & vbTab
+                aWork = aWork & aRSItem("Remark") & vbTab
+                aWork = aWork & aRSItem("ItemCode") & vbTab
+                aWork = aWork & aRSItem("ImgFile") & vbTab
 
-                Me.fgList.AddItem(mvWork)
+                Me.fgList.AddItem(aWork)
                 Me.fgList.RowData(Me.fgList.Rows - 1) = "I"
-                mvRSB.MoveNext()
+                aRSItem.MoveNext()
             End While
             '------------------------------------------------------------
-            mvRSA.MoveNext()
+            aRSType.MoveNext()
         End While
 
         With Me.fgList

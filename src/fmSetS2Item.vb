@@ -425,13 +425,13 @@ ErrorHandler:
         '
         '--- pick TypeNo
         '
-        Dim J%, vk%
+        Dim J%, vNextItemNo%
         Dim vTypeNo As Integer
         ' All add-ons of a parent share one group. The group is the largest TypeNo already in the
         ' grid. If no grid row is above the base, the group is one past the largest TypeNo above
         ' the base in the whole table, for example 10005 gives 10006. If there is none, it is
         ' 20001 for gAPID "BHQ" and 10001 otherwise.
-        vTypeNo = Convert.ToInt32(ValFS(mcAUTOSET_TYPE))
+        vTypeNo = mcAUTOSET_TYPE
         If mGrid.Rows > 1 Then
             For I = 1 To mGrid.Rows - 1
                 J = Val(mGrid.Item(I, "TypeNo"))
@@ -440,7 +440,7 @@ ErrorHandler:
                 End If
             Next
         End If
-        If vTypeNo = ValFS(mcAUTOSET_TYPE) Then
+        If vTypeNo = mcAUTOSET_TYPE Then
             vSQL = "select Distinct TypeNo from MenuItem " _
                         & " WHERE TypeNo > " & mcAUTOSET_TYPE _
                         & " Order By TypeNo Desc "
@@ -464,9 +464,9 @@ ErrorHandler:
                 & "   and Remark = " & QuotStr(msS1Name) _
                 & " Order By ItemNo Desc "
         Dim rs As FitsRS = goFC.Execute()
-        vk = 1
+        vNextItemNo = 1
         If rs.EOF = False Then
-            vk = Val(rs.Item("ItemNo") & "") + 1
+            vNextItemNo = Val(rs.Item("ItemNo") & "") + 1
         End If
         rs.Close()
         Me.Enabled = False
@@ -484,7 +484,7 @@ ErrorHandler:
                 oS2.ItemName = vMenuName & oS2.ItemName
             End If
             ' Pasted rows take the group's next free numbers, not the copied ones.
-            oS2.ItemNo = vk
+            oS2.ItemNo = vNextItemNo
             oS2.Remark = msS1Name
             oS2.TypeNo = vTypeNo
             oS2.OpenCode = "N"
@@ -514,7 +514,7 @@ ErrorHandler:
             Dim rs2 As FitsRS = goFC.Execute()
             mGrid.AddRow()
             mGrid.LoadRowByRecordSet(rs2, mGrid.LastRow)
-            vk = vk + 1
+            vNextItemNo = vNextItemNo + 1
         Loop
         vMsg = _T("已複製")
         DisplblMsg(lblMsg, vMsg)
