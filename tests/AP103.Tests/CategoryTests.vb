@@ -1,4 +1,4 @@
-''' <summary>Job 2 (categories tab) and the delete cascade of cmdDelMenutype.</summary>
+''' <summary>The categories tab and the delete cascade of cmdDelMenutype.</summary>
 Public Class CategoryTests
     ''' <summary>Presses the OK button of the colour dialog after setting its colour.</summary>
     Private Shared Sub PickColour(ByVal f As fmAP103, ByVal c As Drawing.Color)

@@ -1,4 +1,4 @@
-''' <summary>Job 12: HQM mode with the GoMenu stand-in in the working folder.</summary>
+''' <summary>HQM mode with the GoMenu stand-in in the working folder.</summary>
 Public Class HqmTests
     <Fact>
     Public Sub OtherTabListsAndUnstopsAndKitchenSwitchTellsGoMenu()

@@ -1,4 +1,4 @@
-''' <summary>Job 5 and the rules of the two import files (ProcTCfile, ProcPCfile, SqlLiteral, the FitsRS writer).</summary>
+''' <summary>Loading the two import files and their rules (ProcTCfile, ProcPCfile, SqlLiteral, the FitsRS writer).</summary>
 Public Class ImportTests
     Private Const PCHead As String = "TypeNo,ItemNo,ItemName,ItemType,Price1,Price2,Price3,KPType,OpenCode,ItemCode,Remark,CtrlFlag,AvailTime"
 

@@ -1,4 +1,4 @@
-''' <summary>Job 7: the buttons under the items grid.</summary>
+''' <summary>The buttons under the items grid.</summary>
 Public Class ItemButtonTests
     Private Shared Function Item(ByVal psCols As String, ByVal psName As String) As String
         Return Scalar("select concat_ws('|', " & psCols & ") from menuitem where itemname = '" & psName & "' order by typeno limit 1")

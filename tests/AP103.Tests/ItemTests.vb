@@ -1,4 +1,4 @@
-''' <summary>Job 6 (items tab), the rename carry-over of fgItem_ValidateEdit and CheckTextInvE.</summary>
+''' <summary>The items tab, the rename carry-over of fgItem_ValidateEdit and CheckTextInvE.</summary>
 Public Class ItemTests
     Friend Shared Sub AddItem(ByVal t As Integer, ByVal no As Integer, ByVal name As String, Optional ByVal kp As String = "K1",
                               Optional ByVal type As String = "", Optional ByVal remark As String = "", Optional ByVal code As String = "")

@@ -1,4 +1,4 @@
-''' <summary>Jobs 10 and 11: the notes tab and the automatic notes tab; cmConvJP.ConvU2B through a note edit.</summary>
+''' <summary>The notes tab and the automatic notes tab; cmConvJP.ConvU2B through a note edit.</summary>
 Public Class NoteTests
     Private Shared Function Notes(ByVal where As String) As String
         Dim rs As FitsRS = Sql("select listno || ':' || itemnote from menunote where " & where & " order by listno, itemnote")

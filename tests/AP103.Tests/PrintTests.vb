@@ -1,4 +1,4 @@
-''' <summary>Job 3: the menu printout lists each category with its items, leaving out 900 and up.</summary>
+''' <summary>The menu printout lists each category with its items, leaving out 900 and up.</summary>
 Public Class PrintTests
     <Fact>
     Public Sub PrintMenuPreviewListsCategoriesAndItems()

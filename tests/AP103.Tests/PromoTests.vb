@@ -1,4 +1,4 @@
-''' <summary>Job 4: the combination promotions, reached from the main window when CalcPromo is Y.</summary>
+''' <summary>The combination promotions, reached from the main window when CalcPromo is Y.</summary>
 Public Class PromoTests
     <Fact>
     Public Sub PromotionsAddEditDelete()

@@ -1,4 +1,4 @@
-''' <summary>Jobs 8 (side dishes, fmSetS2Item) and 9 (side-dish tiers, frmSetS2_LV), with the group
+''' <summary>Side dishes (fmSetS2Item) and side-dish tiers (frmSetS2_LV), with the group
 ''' numbering of fmSetS2Item and the tier string of frmSetS2_LV.</summary>
 Public Class SideDishTests
     ''' <summary>Clicks a grid cell with the mouse over it, as the user does.</summary>
@@ -19,7 +19,7 @@ Public Class SideDishTests
         Return Scalar("select concat_ws('|', typeno, itemno, itemname, price1, kptype, itemtype, ctrlflag, imgfile) from menuitem where " & psWhere)
     End Function
 
-    ''' <summary>Job 8: refused for a plain item; for a set item: add (a new group, one past the
+    ''' <summary>Side dishes: refused for a plain item; for a set item: add (a new group, one past the
     ''' highest side-dish group), cell edits, quantity, kitchen printer (xxCode's KPType codes),
     ''' printing off, copy down, colour, renumber and delete, each written to MENUITEM.</summary>
     <Fact>
@@ -84,7 +84,7 @@ Public Class SideDishTests
         End Try
     End Sub
 
-    ''' <summary>Job 8 with the group numbering: the form lists the item's side dishes; add and pick
+    ''' <summary>Side dishes with the group numbering: the form lists the item's side dishes; add and pick
     ''' from the menu join the highest group in the list (add: next number in the group; pick: the
     ''' row count; a cancelled pick adds nothing); copy writes the selected rows to a file and paste
     ''' adds them, renamed, to another item (an empty list: one past the highest group in MENUITEM)
@@ -166,7 +166,7 @@ Public Class SideDishTests
         End Try
     End Sub
 
-    ''' <summary>Job 9 with the tier string: the tiers are the item's side-dish CtrlFlag values
+    ''' <summary>Side-dish tiers with the tier string: the tiers are the item's side-dish CtrlFlag values
     ''' (groups 10000 and up), a zero quantity is refused, and OK saves the quantities in tier order
     ''' joined by "/", "=" marking a mandatory tier, into the item's CtrlFlag and the items grid.</summary>
     <Fact>

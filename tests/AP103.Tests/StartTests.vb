@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>Job 1: the main window opens with the categories and the per-store switches applied;
-''' job 13: the log, the error file and Exit.</summary>
+''' <summary>The main window opens with the categories and the per-store switches applied;
+''' the log, the error file and Exit.</summary>
 Public Class StartTests
     <Fact>
     Public Sub MainWindowLoadsCategoriesAndSwitches()
@@ -94,7 +94,7 @@ Public Class StartTests
         Pump()
     End Sub
 
-    ''' <summary>Job 13: double-clicking the date shows the log, the mode label the error file (or
+    ''' <summary>Double-clicking the date shows the log, the mode label the error file (or
     ''' says it is missing); Exit closes the window opened through ShowForm.</summary>
     <Fact>
     Public Sub LogErrorFileAndExit()
