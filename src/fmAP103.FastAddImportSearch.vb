@@ -478,7 +478,7 @@ ProcError:
         Dim sItemName As String
         Dim sID As String
         Dim sFilename As String
-        Dim t As IO.StreamReader
+        Dim oReader As IO.StreamReader
         Dim sMsg As String = ""
         Dim sNoteMark As String = ""
         sFilename = App.Path & "\CopyS2Temp.txt"
@@ -496,15 +496,15 @@ ProcError:
 
         Dim oMenuItem As New MENUITEM
 
-        t = New IO.StreamReader(sFilename, System.Text.Encoding.Default)
+        oReader = New IO.StreamReader(sFilename, System.Text.Encoding.Default)
         sMsg = _T("已複製", "")
         DisplblMsg(lblMsg, sMsg, 0)
 
 ProcExit:
         On Error Resume Next
-        ' t is Nothing when the copy file is missing. Resume Next lets Close fail quietly so that
-        ' Me.Enabled is still restored.
-        t.Close()
+        ' oReader is Nothing when the copy file is missing. Resume Next lets Close fail quietly so
+        ' that Me.Enabled is still restored.
+        oReader.Close()
         Me.Enabled = True
         Exit Sub
 

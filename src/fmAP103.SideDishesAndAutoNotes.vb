@@ -183,7 +183,7 @@ ErrHand:
         Dim i
         Dim vMsgStr As String
         Dim vPGID As String
-        Dim vItemNo, vItemName, vItemName2, vTypeNo
+        Dim vItemName, vItemName2, vTypeNo
         Dim vOldCnt As Integer
         vMsgStr = ""
         vPGID = ""
@@ -202,8 +202,6 @@ ErrHand:
             vTypeNo = fg5.Item(i, 0)
             ' Grid columns are read as follows: 0 is the TypeNo, 3 is the new name, and 4 is the
             ' old name matched in OrderI.
-            vItemNo = fg5.Item(i, 1)
-            vItemName2 = fg5.Item(i, 2)
             vItemName = fg5.Item(i, 3)
             vItemName2 = fg5.Item(i, 4)
             Call DoEvents()
@@ -296,7 +294,6 @@ ErrHand:
 
         Dim i
         Dim vRow
-        Dim vTypeNo
         Dim vRNo
         vMsgStr = ""
         vPGID = ""
@@ -311,8 +308,6 @@ ErrHand:
             vSQL = vSQL & " WHERE RNo = " & vRNo
             goFC.Execute(vSQL, 0)
         Next i
-
-        vTypeNo = mcAUTONOTE_TYPE
 
         vSQL = "select RNO,TypeNo, ListNo ,ItemNote, Remark "
         vSQL = vSQL & " ,FileDate,updDate from MENUNOTE"

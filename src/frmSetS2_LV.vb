@@ -220,7 +220,7 @@ ErrHand:
 
     Private Sub fgItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fgItem.Click
         On Error GoTo ErrHand
-        Dim _Data As Object
+        Dim _vMark As Object
 
         ' Row 0 is the header. Clicks on it or outside any row are ignored.
         If fgItem.Row < 1 Then Exit Sub
@@ -230,8 +230,8 @@ ErrHand:
         If fgItem.MouseCol = 2 Then
             ' A click in column 2 toggles the "V" mark. cmdOK counts a tier as mandatory only when
             ' the cell is exactly "V".
-            _Data = fgItem(fgItem.Row, 2)
-            If _Data = "V" Then
+            _vMark = fgItem(fgItem.Row, 2)
+            If _vMark = "V" Then
                 fgItem(fgItem.Row, 2) = ""
             Else
                 fgItem(fgItem.Row, 2) = "V"
